@@ -1,0 +1,405 @@
+Imports OmniaIS
+
+Partial Public Module ModuloDisegni
+
+
+    Public Sub DisegnaColoriSuperfici(ByVal dis As ICadDisegno, ByVal nmet As MetodiStrisce, ByVal filtok As Boolean)
+        ' FS is hidden and every result layer is emptied so that only the coloured surfaces remain
+        ' visible.
+        dis.Livelli.Attiva("FS")
+        dis.Livelli.StatoVisibile("FS") = False
+        dis.Livelli.Attiva("Strisce")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("Superfici")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("Arco")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("Raggi")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("StrisciaEvidenziata")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("Centro")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("SuperficiFS")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.StatoVisibile("SuperficiFS") = True
+        Dim stilsup As CadStileTratto
+        stilsup = dis.Stili.AggiungiStileTratto(CSng(gp_spe_superfi), True)
+        Dim stilfil As CadStileTratto
+        stilfil = dis.Stili.AggiungiStileTratto(CSng(gp_spe_sfiltre), True)
+        If gp_suprot = SuperficiRottura.circolare Then
+            Dim elefil As New SDaTVector(Of IndiceSuperficie)
+            Dim elenco As SDaTVector(Of IndiceSuperficie)
+            elenco = CreaElencoSuperfici(nmet)
+            OrdinaEFiltraElencoSuperfici(elenco, elefil, filtok)
+            If gp_dis_sfiltre Then
+                For i = 0 To elefil.Numero - 1
+                    ' Filtered surfaces are added before the coloured list, so every entry of
+                    ' elenco is added after them.
+                    Dim pcen As New G2dPunto(gp_xcentro(elefil(i).ICen), gp_ycentro(elefil(i).ICen))
+                    Dim ppmin As New G2dPunto(gp_xpmin(elefil(i).ISup, elefil(i).ICen), gp_ypmin(elefil(i).ISup, elefil(i).ICen))
+                    Dim ppmax As New G2dPunto(gp_xpmax(elefil(i).ISup, elefil(i).ICen), gp_ypmax(elefil(i).ISup, elefil(i).ICen))
+                    ' AggiungiArco takes start, intermediate and end points; the intermediate
+                    ' point comes from the centre and the lower end point.
+                    Dim ppas As G2dPunto = G2d.PuntoSuArco(pcen, ppmin, Math.PI / 8, 0.01)
+                    dis.AggiungiArco(ppmin, ppas, ppmax, "", gp_col_sfiltre, stilfil.Indice)
+                Next
+            End If
+            'ciclo sugli elementi di elenco
+            For i As Integer = elenco.Numero - 1 To 0 Step -1
+                Dim ppcen As New G2dPunto(gp_xcentro(elenco(i).ICen), gp_ycentro(elenco(i).ICen))
+                Dim pinf As New G2dPunto(gp_xpmin(elenco(i).ISup, elenco(i).ICen), gp_ypmin(elenco(i).ISup, elenco(i).ICen))
+                Dim psup As New G2dPunto(gp_xpmax(elenco(i).ISup, elenco(i).ICen), gp_ypmax(elenco(i).ISup, elenco(i).ICen))
+                Dim ppas As G2dPunto = G2d.PuntoSuArco(ppcen, pinf, Math.PI / 8, 0.01)
+                dis.AggiungiArco(pinf, ppas, psup, "", elenco(i).Colore, stilsup.Indice)
+            Next
+        ElseIf gp_suprot = SuperficiRottura.generica Then
+            Dim elefil As New SDaTVector(Of IndiceSupGen)
+            Dim elenco As SDaTVector(Of IndiceSupGen)
+            elenco = CreaElencoSupGen(nmet)
+            OrdinaEFiltraElencoSupGen(elenco, elefil, filtok)
+            If gp_dis_sfiltre Then
+                For i = 0 To elefil.Numero - 1
+                    ' A surface of n points gives n - 1 segments; with fewer than two points the
+                    ' loop body never runs.
+                    For j = 0 To gp_numpunt(elefil(i).ISup) - 2
+                        Dim ppst1 As New G2dPunto(gp_xspunto(j, elefil(i).ISup), gp_yspunto(j, elefil(i).ISup))
+                        Dim ppst2 As New G2dPunto(gp_xspunto(j + 1, elefil(i).ISup), gp_yspunto(j + 1, elefil(i).ISup))
+                        dis.AggiungiSegmento(ppst1, ppst2, "", gp_col_sfiltre, stilfil.Indice)
+                    Next
+                Next
+            End If
+            'ciclo sugli elementi di elenco
+            For i As Integer = elenco.Numero - 1 To 0 Step -1
+                For j = 0 To gp_numpunt(elenco(i).ISup) - 2
+                    Dim ppst1 As New G2dPunto(gp_xspunto(j, elenco(i).ISup), gp_yspunto(j, elenco(i).ISup))
+                    Dim ppst2 As New G2dPunto(gp_xspunto(j + 1, elenco(i).ISup), gp_yspunto(j + 1, elenco(i).ISup))
+                    dis.AggiungiSegmento(ppst1, ppst2, "", elenco(i).Colore, stilsup.Indice)
+                Next
+            Next
+        End If
+
+
+    End Sub
+
+    ''' <summary>
+    ''' Same layer reset as DisegnaColoriSuperfici, but here Superfici is the layer left visible and
+    ''' SuperficiFS is emptied.
+    ''' </summary>
+    Public Sub DisegnaSuperfici(ByVal dis As ICadDisegno)
+        dis.Livelli.Attiva("FS")
+        dis.Livelli.StatoVisibile("FS") = False
+        dis.Livelli.Attiva("Strisce")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("Arco")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("Raggi")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("StrisciaEvidenziata")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("Centro")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("SuperficiFS")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.Attiva("Superfici")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.StatoVisibile("Superfici") = True
+        Dim nc As Integer
+        Dim nsu As Integer
+        Dim ns As Integer
+        Dim inf As G2dPunto
+        Dim sup As G2dPunto
+        Dim stilsup As CadStileTratto
+        stilsup = dis.Stili.AggiungiStileTratto(CSng(gp_spe_superfi), True)
+        If gp_suprot = SuperficiRottura.circolare Then
+            For nc = 0 To gp_ncentri - 1
+                ' A centre with gp_numsup(nc) = 0 draws nothing.
+                For nsu = 0 To gp_numsup(nc) - 1
+                    Dim pcen As New G2dPunto(gp_xcentro(nc), gp_ycentro(nc))
+                    Dim ppmin As New G2dPunto(gp_xpmin(nsu, nc), gp_ypmin(nsu, nc))
+                    Dim ppmax As New G2dPunto(gp_xpmax(nsu, nc), gp_ypmax(nsu, nc))
+                    Dim ppas As G2dPunto = G2d.PuntoSuArco(pcen, ppmin, Math.PI / 8, 0.01)
+                    dis.AggiungiArco(ppmin, ppas, ppmax, "", gp_col_superfi)
+                Next
+            Next
+        ElseIf gp_suprot = SuperficiRottura.generica Then
+            ' Generic surfaces are not grouped by centre; all gp_nsuper surfaces are drawn with
+            ' the same colour.
+            For nsu = 0 To gp_nsuper - 1
+                For ns = 0 To gp_numpunt(nsu) - 2
+                    inf = New G2dPunto(gp_xspunto(ns, nsu), gp_yspunto(ns, nsu))
+                    sup = New G2dPunto(gp_xspunto(ns + 1, nsu), gp_yspunto(ns + 1, nsu))
+                    dis.AggiungiSegmento(inf, sup, "", gp_col_superfi)
+                Next
+            Next
+        End If
+    End Sub
+
+    Public Sub DisegnaScalaColori(ByVal dis As ICadDisegno, ByVal lun_mm As Double, ByVal lun_m As Double, ByVal nmet As MetodiStrisce)
+        Dim i As Integer
+        Dim fsrif As Double
+        Dim fsmin As Double
+        Dim fsmax As Double
+        Dim cfsmin As Double
+        Dim cfsmax As Double
+        Dim ppos As Double
+        Dim y0 As Double
+        Dim colore As Color
+        Dim fs_inf As Double
+        Dim fs_sup As Double
+        Dim hson As Double
+        Dim hson1 As Double
+        Dim hson2 As Double
+        Dim x0 As Double
+        Dim xmin As Double
+        Dim ymin As Double
+        Dim xmax As Double
+        Dim ymax As Double
+        Dim cont As Integer
+
+        ' Only the ScalaColori layer is emptied, so the surfaces already drawn stay in place under
+        ' the legend.
+        dis.Livelli.StatoVisibile("FS") = False
+        dis.Livelli.Attiva("ScalaColori")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.StatoVisibile("ScalaColori") = True
+
+        Call CalcolaLimiti(xmin, ymin, xmax, ymax)
+        ' Text height follows the larger drawing extent, capped at 0.17. An extent of 7 gives 0.1
+        ' and an extent of 35 gives 0.5, which is cut to 0.17.
+        hson = Math.Max(xmax - xmin, ymax - ymin) / 70
+        If hson > 0.17 Then
+            hson = 0.17
+        End If
+        ' Extents up to 100 use factors 25 and 30; larger extents use 26 and 31. For hson = 0.1,
+        ' hson1 is 2.5 or 2.6.
+        If Math.Max(xmax - xmin, ymax - ymin) <= 20 Then
+            hson2 = 30 * hson
+            hson1 = 25 * hson
+        ElseIf Math.Max(xmax - xmin, ymax - ymin) > 20 And Math.Max(xmax - xmin, ymax - ymin) <= 100 Then
+            hson2 = 30 * hson
+            hson1 = 25 * hson
+        ElseIf Math.Max(xmax - xmin, ymax - ymin) > 100 And Math.Max(xmax - xmin, ymax - ymin) <= 400 Then
+            hson2 = 31 * hson
+            hson1 = 26 * hson
+        ElseIf Math.Max(xmax - xmin, ymax - ymin) > 400 Then
+            hson2 = 31 * hson
+            hson1 = 26 * hson
+        End If
+        fsrif = FsMinimoNorma()
+        ' Any method not listed here leaves fsmin and fsmax at 0.
+        If nmet = MetodiStrisce.fellenius Then
+            fsmin = gp_fsfell_min
+            fsmax = gp_fsfell_max
+        ElseIf nmet = MetodiStrisce.bishop Then
+            fsmin = gp_fsbish_min
+            fsmax = gp_fsbish_max
+        ElseIf nmet = MetodiStrisce.janbusem Then
+            fsmin = gp_fsjanb_s_min
+            fsmax = gp_fsjanb_s_max
+        ElseIf nmet = MetodiStrisce.janbucom Then
+            fsmin = gp_fsjanb_c_min
+            fsmax = gp_fsjanb_c_max
+        ElseIf nmet = MetodiStrisce.morgprice Then
+            fsmin = gp_fsmopr_min
+            fsmax = gp_fsmopr_max
+        ElseIf nmet = MetodiStrisce.spencer Then
+            fsmin = gp_fsspen_min
+            fsmax = gp_fsspen_max
+        ElseIf nmet = MetodiStrisce.sarma Then
+            fsmin = gp_fssarm_min
+            fsmax = gp_fssarm_max
+        End If
+
+        Dim nsup As Integer
+        Dim ltot As Double
+        Dim nstot As Integer = 0
+        ltot = lun_m
+        If gp_suprot = SuperficiRottura.circolare Then
+            ' Total surfaces used as the denominator of every percentage label.
+            nstot = ContaSuperfici()
+        ElseIf gp_suprot = SuperficiRottura.generica Then
+            nstot = ContaSupGen()
+        End If
+        ' By default the legend starts to the right of and above the lower-right corner of the
+        ' drawing limits; gp_attivasca switches to the stored position.
+        If Not gp_attivasca Then
+            x0 = xmax + 20 * hson
+            y0 = ymin + 20 * hson
+        Else
+            x0 = gp_xscalacol
+            y0 = gp_yscalacol
+        End If
+        ' Five equal bands from fsmin up to the reference value. With fsmin = 0.8 and fsrif = 1.3
+        ' each band is 0.1 wide: 0.8–0.9 up to 1.2–1.3.
+        If fsmin < fsrif Then
+            ' ScalaColori 1
+            For i = 0 To 4
+                cfsmin = fsmin + i * (fsrif - fsmin) / 5
+                cfsmax = fsmin + (i + 1) * (fsrif - fsmin) / 5
+                Dim pst1 As New G2dPunto(x0, y0)
+                Dim pst2 As New G2dPunto(x0 + ltot, y0)
+                Dim pst3 As New G2dPunto(x0 + ltot, y0 + ltot)
+                Dim pst4 As New G2dPunto(x0, y0 + ltot)
+                Dim StileRetino As CadStileRetino
+                StileRetino = dis.Stili.AggiungiStileRetino(True)
+                StileRetino.Riempimento.Tipo = CadDatiTinta.TipoRetino.Solido
+                StileRetino.Riempimento.PiastrellaScala = 0.1
+                Dim stiltrat As CadStileTratto
+                stiltrat = dis.Stili.AggiungiStileTratto(0.8, True)
+                Dim retqloc As New G2dPoligono(4)
+                retqloc.Vertice(0) = pst1
+                retqloc.Vertice(1) = pst2
+                retqloc.Vertice(2) = pst3
+                retqloc.Vertice(3) = pst4
+                ' The band colour is taken at the midpoint of the band, 0.85 for the first band in
+                ' the example above.
+                colore = TrovaColoreFsNo(fsmin, fsrif, 0.5 * (cfsmin + cfsmax))
+                ' The fourth argument is True only for the first band of each scale.
+                nsup = ContaSuperfici(nmet, cfsmin, cfsmax, i = 0, True)
+                dis.AggiungiPoligono(retqloc, "", colore)
+                Dim StileTesto As CadStileTesto
+                StileTesto = dis.Stili.AggiungiStileTesto(CSng(hson1), "Arial", True)
+                Dim alltesto As New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Metà)
+                Dim ptesto As New G2dPunto(pst2.x + lun_m / 2, pst2.y + lun_m / 5)
+                dis.AggiungiTesto(ptesto, String.Format("{0:n3}<FS<{1:n3}", cfsmin, cfsmax), 0, alltesto, "", Color.Black)
+                alltesto = New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Metà)
+                Dim ptesto1 As New G2dPunto(pst1.x - lun_m / 2, pst2.y + lun_m / 5)
+                ' nsup / nstot is a Double division, so nstot = 0 gives NaN or infinity in the
+                ' label instead of an exception.
+                dis.AggiungiTesto(ptesto1, String.Format("({0}={1:N2}%)", nsup, 100 * nsup / nstot), 0, alltesto, "", Color.Black)
+                ' Each band is a square of side lun_m stacked upward; y0 is not reset, so the
+                ' second scale continues above the first.
+                y0 = y0 + lun_m
+            Next
+        End If
+        ' With fsmin = fsrif only this scale is drawn; with fsrif = fsmax all five bands collapse
+        ' to the single value fsrif.
+        If fsrif <= fsmax Then
+            ' Scala colori 2
+            For i = 0 To 4
+                cfsmin = fsrif + i * (fsmax - fsrif) / 5
+                cfsmax = fsrif + (i + 1) * (fsmax - fsrif) / 5
+                Dim pst1 As New G2dPunto(x0, y0)
+                Dim pst2 As New G2dPunto(x0 + ltot, y0)
+                Dim pst3 As New G2dPunto(x0 + ltot, y0 + ltot)
+                Dim pst4 As New G2dPunto(x0, y0 + ltot)
+                Dim StileRetino As CadStileRetino
+                StileRetino = dis.Stili.AggiungiStileRetino(True)
+                StileRetino.Riempimento.Tipo = CadDatiTinta.TipoRetino.Solido
+                StileRetino.Riempimento.PiastrellaScala = 0.1
+                Dim stiltrat As CadStileTratto
+                stiltrat = dis.Stili.AggiungiStileTratto(0.8, True)
+                Dim retqloc As New G2dPoligono(4)
+                retqloc.Vertice(0) = pst1
+                retqloc.Vertice(1) = pst2
+                retqloc.Vertice(2) = pst3
+                retqloc.Vertice(3) = pst4
+                ' Bands above the reference value use TrovaColoreFsSi, those below it
+                ' TrovaColoreFsNo, both over the range of their own scale.
+                colore = TrovaColoreFsSi(fsrif, fsmax, 0.5 * (cfsmin + cfsmax))
+                nsup = ContaSuperfici(nmet, cfsmin, cfsmax, i = 0, True)
+                dis.AggiungiPoligono(retqloc, "", colore)
+                Dim StileTesto As CadStileTesto
+                StileTesto = dis.Stili.AggiungiStileTesto(CSng(hson1), "Arial", True)
+                Dim alltesto As New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Metà)
+                Dim ptesto As New G2dPunto(pst2.x + lun_m / 2, pst2.y + lun_m / 5)
+                dis.AggiungiTesto(ptesto, String.Format("{0:n3}<FS<{1:n3}", cfsmin, cfsmax), 0, alltesto, "", Color.Black)
+                alltesto = New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Metà)
+                Dim ptesto1 As New G2dPunto(pst1.x - lun_m / 2, pst2.y + lun_m / 5)
+                dis.AggiungiTesto(ptesto1, String.Format("({0}={1:N2}%)", nsup, 100 * nsup / nstot), 0, alltesto, "", Color.Black)
+                y0 = y0 + lun_m
+            Next
+        End If
+    End Sub
+
+    Public Function FSminCentro(ByVal nmet As MetodiStrisce, ByVal icen As Integer) As Double
+        Dim ns As Integer
+        Dim fst As Double
+        ' A centre with no surfaces returns positive infinity.
+        FSminCentro = Double.PositiveInfinity
+        For ns = 0 To gp_numsup(icen) - 1
+            If nmet = MetodiStrisce.fellenius Then
+                fst = gp_fsfellen(ns, icen)
+            End If
+            If nmet = MetodiStrisce.bishop Then
+                fst = gp_fsbishop(ns, icen)
+            End If
+            If nmet = MetodiStrisce.janbusem Then
+                fst = gp_fsjanbus(ns, icen)
+            End If
+            If nmet = MetodiStrisce.janbucom Then
+                fst = gp_fsjanbuc(ns, icen)
+            End If
+            If nmet = MetodiStrisce.morgprice Then
+                fst = gp_fsmorpri(ns, icen)
+            End If
+            If nmet = MetodiStrisce.spencer Then
+                fst = gp_fsspence(ns, icen)
+            End If
+            If nmet = MetodiStrisce.sarma Then
+                fst = gp_fssarma(ns, icen)
+            End If
+            If fst < FSminCentro Then
+                FSminCentro = fst
+            End If
+        Next
+    End Function
+
+    Public Function TrovaCentroVicino(ByVal x As Double, ByVal y As Double) As Integer
+        Dim pp As New G2dPunto(x, y)
+        Dim pc As G2dPunto
+        Dim dc As Double
+        Dim dmin As Double
+
+        dmin = Double.PositiveInfinity
+        Dim nc As Integer
+        For nc = 0 To gp_ncentri - 1
+            ' Centres without surfaces are skipped, so they are never returned.
+            If gp_numsup(nc) <> 0 Then
+                pc = New G2dPunto(gp_xcentro(nc), gp_ycentro(nc))
+                ' Only the ordering of distances is used, never their value; with equal distances
+                ' the strict comparison keeps the lower index.
+                dc = G2d.DistanzaPuntoPunto2(pp, pc)
+                If dc < dmin Then
+                    dmin = dc
+                    ' If no centre has surfaces the function returns the default 0, the same value
+                    ' as centre 0.
+                    TrovaCentroVicino = nc
+                End If
+            End If
+        Next
+    End Function
+
+    Public Sub DisegnaRaggi(ByVal dis As ICadDisegno, ByVal icen As Integer)
+        dis.Livelli.Attiva("Raggi")
+        dis.SvuotaLivelloAttivo()
+        dis.Livelli.StatoVisibile("Raggi") = True
+        Dim stilraggi As CadStileTratto
+        stilraggi = dis.Stili.AggiungiStileTratto(0.5, True)
+        Dim pcen As G2dPunto
+        Dim pmin As G2dPunto
+        Dim pmax As G2dPunto
+        Dim pmez As G2dPunto
+        pcen = New G2dPunto(gp_xcentro(icen), gp_ycentro(icen))
+        ' Radii and arc of surface 0 of the centre are always drawn.
+        pmin = New G2dPunto(gp_xpmin(0, icen), gp_ypmin(0, icen))
+        pmax = New G2dPunto(gp_xpmax(0, icen), gp_ypmax(0, icen))
+        pmez = G2d.PuntoSuArco(pcen, pmin, Math.PI / 8, 0.01)
+        dis.AggiungiSegmento(pmin, pcen, "", Color.Black)
+        dis.AggiungiSegmento(pmax, pcen, "", Color.Black)
+        dis.AggiungiArco(pmin, pmez, pmax, "", Color.Black)
+        ' With gp_tiprag = 1 the last surface of the centre is drawn as well; a centre with a
+        ' single surface draws only one set.
+        If gp_tiprag = 1 And gp_numsup(icen) > 1 Then
+            Dim pminr As New G2dPunto(gp_xpmin(gp_numsup(icen) - 1, icen), gp_ypmin(gp_numsup(icen) - 1, icen))
+            Dim pmaxr As New G2dPunto(gp_xpmax(gp_numsup(icen) - 1, icen), gp_ypmax(gp_numsup(icen) - 1, icen))
+            Dim pmezr As G2dPunto = G2d.PuntoSuArco(pcen, pminr, Math.PI / 8, 0.01)
+            dis.AggiungiSegmento(pminr, pcen, "", Color.Black)
+            dis.AggiungiSegmento(pmaxr, pcen, "", Color.Black)
+            dis.AggiungiArco(pminr, pmezr, pmaxr, "", Color.Black)
+        End If
+
+    End Sub
+
+End Module

@@ -1,0 +1,61 @@
+Partial Class Principale
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SalvaImmagineToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VerticiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NumeroVerticiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CoordinateVerticiToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StrisceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VisualizzaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CaratteristicheToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SuperficiGenerateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RaggiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MagliaCentriToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RisultatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RiassuntoCalcoloToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SuperficiFsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MappaFsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FiltroSuperficiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConfrontoFsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DiagrammaTensioniToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContattiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ManualeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InvioFilePerAssistenzaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModalitàDEMOToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents Nuovo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Apri As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Salva As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Annulla As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DatiGenerali As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Normativa As System.Windows.Forms.ToolStripButton
+    Friend WithEvents InserimentoStrati As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Falda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CoordinateStrati As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ProprietàTerreni As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AssegnaProprietà As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Carichi As System.Windows.Forms.ToolStripButton
+    Friend WithEvents EliminaCarichi As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Interventi As System.Windows.Forms.ToolStripButton
+    Friend WithEvents EliminaInterventi As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ScaviRinterri As System.Windows.Forms.ToolStripButton
+    Friend WithEvents EliminaScaRin As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GeneraliCalcolo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Elabora As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CreaRelazione As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Contatti As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Manuale As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ColoreSfondo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Calcolatrice As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents lb_puntatore As System.Windows.Forms.ToolStripLabel
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class Principale
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cb_metodi As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents dlg_colore As System.Windows.Forms.ColorDialog
+    Friend WithEvents ttp_puntatore As System.Windows.Forms.ToolTip
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ChiudiFunzioneToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OttimizzaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZoomFinestraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MisuraDistanzaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ProprietàStratoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProprietàFaldaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProprietàTiranteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancellaTiranteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProprietàTerraRinforzataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancellaTerraRinforzataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProprietàMuroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancellaMuroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProprietàCaricoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancellaCaricoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProprietàGradonaturaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancellaGradonaturaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProprietàPalificataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancellaPalificataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProprietàRinterroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CancellaRinterroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Polilinea As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Taglia As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SpostaPunto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents EliminaPunto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents VisualizzaStrisce As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CaratteristicheStrisce As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SuperficiGenerate As System.Windows.Forms.ToolStripButton
+    Friend WithEvents VisualizzaRaggi As System.Windows.Forms.ToolStripButton
+    Friend WithEvents VMagliaCentri As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Riassunto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SuperficiFs As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MappaFs As System.Windows.Forms.ToolStripButton
+    Friend WithEvents FiltroSuperfici As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DiagrTensioni As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Confronta As System.Windows.Forms.ToolStripButton
+    Friend WithEvents toolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PolilineaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AggiungiPuntoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SpostaPuntoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminaPuntoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
