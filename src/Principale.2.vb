@@ -23,9 +23,21 @@ Partial Public Class Principale
         InitializeComponent()
 
         ' Mono's tool-strip panels neither turn the right-hand toolbar upright nor move the status
-        ' bar into its row: both are set here, so that they show as designed.
+        ' bar into its row: both are set here, so that they show as designed. Nor do they lay a strip
+        ' out again when its items grow or appear, nor keep a panel two rows high once its strips would
+        ' fit side by side: the top and right toolbars span their rows, each panel keeps the height of
+        ' its two rows, the grid boxes keep their designed width and the status panels fit their text.
         ToolStrip2.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow
         StatusStrip1.Location = New Point(0, 0)
+        ToolStrip1.Stretch = True
+        ToolStrip2.Stretch = True
+        ToolStripContainer1.TopToolStripPanel.MinimumSize = New Size(0, MenuStrip1.Height + ToolStrip1.Height)
+        ToolStripContainer1.BottomToolStripPanel.MinimumSize = New Size(0, StatusStrip1.Height + ToolStrip3.Height)
+        For Each t As ToolStripTextBox In {sgnaps_x0, sgnaps_y0, sgnaps_px, sgnaps_py}
+            t.TextBox.MinimumSize = New Size(60, 0)
+        Next
+        sb_pan2.AutoSize = True
+        sb_pan3.AutoSize = True
 
         ' The window opens maximised only when this global flag is set.
         If g_dp.ParGlo(0).ParBoolean(0) = True Then Me.WindowState = FormWindowState.Maximized

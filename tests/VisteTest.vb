@@ -7,7 +7,7 @@ Imports System.Reflection
 Public Class VisteTest
 
     ''' <summary>A left click on the drawing at the real point (x, y), as the mouse gives it.</summary>
-    Private Shared Sub ClicCad(ByVal fm As Principale, ByVal x As Double, ByVal y As Double)
+    Friend Shared Sub ClicCad(ByVal fm As Principale, ByVal x As Double, ByVal y As Double)
         Dim p As Point = fm.m_minicad.CadPuntoFormDaReale(x, y)
         GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(fm.m_minicad, New Object() {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
     End Sub
