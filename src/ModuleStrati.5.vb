@@ -486,7 +486,7 @@ Partial Public Module ModuleStrati
     ''' inferiore del cerchio con il profilo del terreno, pmed il punto dell'arco a meta' fra i due,
     ''' area l'area compresa fra l'arco e il profilo. Falso se il cerchio non taglia il pendio, se
     ''' esce dal fondo degli strati, se ("Sopra spezzata") scende sotto la spezzata, se taglia il piede di un muro o di una gradonatura (quando
-    ''' richiesto) o se l'area e' troppo piccola, come per le superfici generiche.
+    ''' richiesto) o se l'area o la profondita' sono sotto i minimi di Generali calcolo.
     ''' </summary>
     Public Function CalcolaSuperficieCirc(ByVal pc As G2dPunto, ByVal toll As Double, ByRef pmin As G2dPunto, ByRef pmed As G2dPunto, ByRef pmax As G2dPunto, ByRef area As Double) As Boolean
         Dim rag As Double
@@ -507,6 +507,7 @@ Partial Public Module ModuleStrati
         Dim ang0 As Double, ang1 As Double, dang As Double
         Dim doppia As Double
         Dim spez As G2dPoligono
+        Dim prof As Double, pend As Double, xt As Double
 
         area = 0
         rag = 0.5 * toll
@@ -608,13 +609,22 @@ Partial Public Module ModuleStrati
             End If
         Next
         spez.Aggiungi(pmin)
+        ' Profondita': massima distanza verticale fra l'arco e il profilo sopra di esso; su ogni
+        ' lato del profilo e' dove l'arco gli e' parallelo (o all'estremo del lato piu' vicino).
+        prof = 0
         For i = 0 To spez.NumVertici - 2
             doppia = doppia + spez.Vertice(i).x * spez.Vertice(i + 1).y - spez.Vertice(i + 1).x * spez.Vertice(i).y
+            If spez.Vertice(i).x > spez.Vertice(i + 1).x Then
+                pend = (spez.Vertice(i).y - spez.Vertice(i + 1).y) / (spez.Vertice(i).x - spez.Vertice(i + 1).x)
+                xt = Math.Max(spez.Vertice(i + 1).x, Math.Min(spez.Vertice(i).x, pc.x + rag * pend / Math.Sqrt(1 + pend * pend)))
+                prof = Math.Max(prof, spez.Vertice(i).y + pend * (xt - spez.Vertice(i).x) - pc.y + Math.Sqrt(Math.Max(0, rag * rag - (xt - pc.x) ^ 2)))
+            End If
         Next
         area = Math.Abs(doppia) / 2
 
-        ' Come per le superfici generiche, le aree di scivolamento sotto 0.25 sono scartate.
-        If area < 0.25 Then
+        ' Area minima (gp_supminav, m2) e profondita' minima (gp_supminhv, m) quando spuntate in
+        ' Generali calcolo; senza area minima, come per le superfici generiche, sotto 0.25.
+        If area < If(gp_supmina, gp_supminav, 0.25) Or (gp_supminh And prof < gp_supminhv) Then
             Return False
         End If
 

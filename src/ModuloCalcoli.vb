@@ -2231,7 +2231,7 @@ Partial Module ModuloCalcoli
             ' methods whose _on flag is set are moved, which is why each Calcola* sets its flag
             ' before calling EliminaSupFsErrato.
             gp_numsup(icen) -= 1
-            If gp_numsup(icen) > 1 Then
+            If gp_numsup(icen) > 0 Then
                 For ind_s As Integer = isup To gp_numsup(icen) - 1
                     gp_xpmin(ind_s, icen) = gp_xpmin(ind_s + 1, icen)
                     gp_ypmin(ind_s, icen) = gp_ypmin(ind_s + 1, icen)

@@ -124,7 +124,7 @@ Partial Public Class Principale
             ElseIf dialog_result = Windows.Forms.DialogResult.Yes Then
                 'metto subito dopo perchè....elimina anche le superfici se ci sono
                 If gp_nsuptot > 0 Then
-                    CancellaRisultati(True)
+                    CancellaRisultati(gp_suprot = SuperficiRottura.circolare)
                     CadDisegnaTutto(False)
                 End If
 

@@ -259,6 +259,29 @@ Public Class RisultatiTest
     End Sub
 
     <Fact>
+    Public Sub J36_EliminataLaPrimaDelleDueSuperficiDiUnCentroRestaLaSeconda()
+        ' Two radii per centre; Visualizza strisce deletes surface 1 of a centre that has two.
+        Dim fm As Principale = Programma.Avvia()
+        Azioni.Clear()
+        gp_xnum = 4
+        gp_ynum = 4
+        gp_ragninc = 1
+        Esegui(fm, "GeneraliCalcoloToolStripMenuItem_Click")
+        Esegui(fm, "ElaboraToolStripMenuItem_Click")
+        Dim cen As Integer = Enumerable.Range(0, gp_ncentri).First(Function(i) gp_numsup(i) = 2)
+        Dim r As Double = gp_ragsup(1, cen), fs As Double = gp_fsfellen(1, cen)
+        Azioni("VisualizzaStrisce") = Sub(f)
+                                          Dim vs As VisualizzaStrisce = CType(f, VisualizzaStrisce)
+                                          vs.ud_centri.Value = cen + 1
+                                          Programma.Clic(vs, "EliminaSuperificie_Click")
+                                      End Sub
+        Esegui(fm, "VisualizzaToolStripMenuItem_Click")
+        Assert.Equal(1, gp_numsup(cen))
+        Assert.Equal(r, gp_ragsup(0, cen))
+        Assert.Equal(fs, gp_fsfellen(0, cen))
+    End Sub
+
+    <Fact>
     Public Sub J33_J34_SuperficiColorateFiltroDelleDieciMinoriEMappaFs()
         Dim fm As Principale = Analizza()
         Esegui(fm, "SuperficiFsToolStripMenuItem_Click")

@@ -129,6 +129,47 @@ Public Class SuperficiTest
         Assert.StartsWith("Sono state generate " & gp_nsuptot & " superfici di scivolamento." & vbCrLf & "Il numero di centri è pari a 12.", Programma.Messaggi(0))
     End Sub
 
+    ''' <summary>Largest vertical distance between the arc of surface isup of centre ic and the ground above it, sampled.</summary>
+    Private Shared Function Profondita(ByVal ic As Integer, ByVal isup As Integer) As Double
+        Dim p As Double = 0
+        For k = 0 To 2000
+            Dim x As Double = gp_xpmin(isup, ic) + (gp_xpmax(isup, ic) - gp_xpmin(isup, ic)) * k / 2000
+            p = Math.Max(p, Terreno(x) - gp_ycentro(ic) + Math.Sqrt(Math.Max(0, gp_ragsup(isup, ic) ^ 2 - (x - gp_xcentro(ic)) ^ 2)))
+        Next
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub J28_AreaMinimaEProfonditaMinimaScartanoLeSuperficiMinori()
+        ' Generica grid of 8 x 8 centres, radii 18 to 23 m, with the default minima; then 100 m² alone, 5 m alone
+        Dim fm As Principale = Programma.Avvia()
+        GeneraCircolari(fm, SuperficiCircolari.generica, Sub(s)
+                                                            Maglia(s, "2000", "2000", "200", 8, 8)
+                                                            Raggio(s, "1800", "100", 5)
+                                                        End Sub)
+        Dim grandi As Integer = 0, profonde As Integer = 0
+        For ic = 0 To gp_ncentri - 1
+            For isup = 0 To gp_numsup(ic) - 1
+                If gp_areasup(isup, ic) >= 100 Then grandi += 1
+                If Profondita(ic, isup) >= 4.999 Then profonde += 1    ' some are 5 m deep exactly, at the crest
+            Next
+        Next
+        Assert.InRange(grandi, 1, gp_nsuptot - 1)
+        Assert.InRange(profonde, 1, gp_nsuptot - 1)
+        ' Area minima 1,000,000 cm², then Profondità minima 500 cm
+        GeneraCircolari(fm, SuperficiCircolari.generica, Sub(s) Return, Sub(ag)
+                                                                            ag.cb_supminh.Checked = False
+                                                                            Scrivi(ag.num_supminav, "1000000")
+                                                                        End Sub)
+        Assert.Equal(grandi, gp_nsuptot)
+        GeneraCircolari(fm, SuperficiCircolari.generica, Sub(s) Return, Sub(ag)
+                                                                            ag.cb_supmina.Checked = False
+                                                                            ag.cb_supminh.Checked = True
+                                                                            Scrivi(ag.num_supminhv, "500")
+                                                                        End Sub)
+        Assert.Equal(profonde, gp_nsuptot)
+    End Sub
+
     <Fact>
     Public Sub J28_LimitataTieneSoloLeSuperficiFraLeAscisseLimite()
         Dim fm As Principale = Programma.Avvia()
@@ -428,6 +469,43 @@ Public Class SuperficiTest
             Assert.Equal(Terreno(gp_xspunto(0, k)), gp_yspunto(0, k), 6)
             Assert.Equal(Terreno(gp_xspunto(gp_numpunt(k) - 1, k)), gp_yspunto(gp_numpunt(k) - 1, k), 6)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub J30_SuperficieGenericaDisegnataDopoSuperficiCircolariDaIlNumeroChiesto()
+        Dim fm As Principale = Programma.Avvia()
+        GeneraCircolari(fm, SuperficiCircolari.generica, Sub(s) Maglia(s, "2500", "2400", "300", 2, 2))
+        Assert.True(gp_nsuptot > 0)
+        ' Superficie generica: Num. superfici 6, then Disegna superficie
+        Programma.Esegui(Sub() Programma.Clic(fm, "GeneraliCalcoloToolStripMenuItem_Click"),
+            Function(f, testo)
+                If testo IsNot Nothing Then Return DialogResult.OK
+                If TypeOf f Is AnalisiGenerali Then
+                    Dim ag As AnalisiGenerali = CType(f, AnalisiGenerali)
+                    ag.BeginInvoke(New Action(Sub()
+                                                  ag.rb_generica.Checked = True
+                                                  Programma.Clic(ag, "ImpSuperficie_Click")
+                                              End Sub))
+                ElseIf TypeOf f Is SuperficieGen Then
+                    Dim sg As SuperficieGen = CType(f, SuperficieGen)
+                    sg.rb_disegna.Checked = True
+                    sg.txt_numsup.Text = "6"
+                    Programma.Clic(sg, "Disegna_Click")
+                End If
+                Return DialogResult.None
+            End Function)
+        For Each p In {New PointF(8, 18), New PointF(20, 8), New PointF(32, 5), New PointF(48, 8.5)}
+            Clicca(fm, p.X, p.Y)
+        Next
+        ' Enter ends the drawing; both dialogs are confirmed as they stand
+        Programma.Esegui(Sub() Programma.Clic(fm, "ChiudiFunzioneToolStripMenuItem_Click"),
+            Function(f, testo)
+                If testo IsNot Nothing Then Return DialogResult.OK
+                If TypeOf f Is SuperficieGen Or TypeOf f Is AnalisiGenerali Then f.BeginInvoke(New Action(Sub() Programma.Clic(f, "Conferma_Click")))
+                Return DialogResult.None
+            End Function)
+        Assert.Equal("Sono state generate 6 superfici di scivolamento.", Programma.Messaggi.Single())
+        Assert.Equal(6, gp_nsuper)
     End Sub
 
 End Class
