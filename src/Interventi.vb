@@ -1,6 +1,7 @@
 Public Class Interventi
     'classe per l'aggiunta/modifica/eliminazione degli interventi
     Private m_punint As InsIntervento 'tipo di punto
+    Private m_indpre As Integer 'riga premuta
     Private b_eventoff As Boolean
 
     Public Sub New()
@@ -209,12 +210,16 @@ Public Class Interventi
 
     End Sub
 
+    Private Sub lb_interventi_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lb_interventi.MouseDown
+        m_indpre = lb_interventi.SelectedIndex
+    End Sub
+
     Private Sub lb_interventi_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lb_interventi.MouseMove
         'se si preme il bottone sinistro ed è selezionata una riga
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
             Dim index As Integer
 
-            index = lb_interventi.SelectedIndex
+            index = m_indpre
             gp_intind = index
             If index < 0 Then Exit Sub
             Dim objl_data As New DataObject

@@ -464,10 +464,10 @@ Partial Public Class Principale
             ' The edited values may move the reinforced earth out of the slope, so validity is
             ' checked again after every confirmed edit.
             If Not ModuloCalcoli.ControllaTerraRinforzata(gp_terind) Then
-                MessageBox.Show("Posizione della terra rinforzata " & gp_ternom(gp_terind) & " non valida" + vbCr + vbLf + _
+                MessageBox.Show("Posizione della terra rinforzata " & gp_ternom(gp_punter(gp_terind)) & " non valida" + vbCr + vbLf + _
                         " perchè si deve trovare tutta all'interno del pendio." + vbCr + vbLf + "Non verrà considerata in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Else
-                MessageBox.Show("Posizione della terra rinforzata " & gp_ternom(gp_terind) & " valida." & _
+                MessageBox.Show("Posizione della terra rinforzata " & gp_ternom(gp_punter(gp_terind)) & " valida." & _
                                 vbCr + vbLf + "Verrà considerata in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If
@@ -499,10 +499,10 @@ Partial Public Class Principale
             ' As for reinforced earth, a confirmed edit can change whether the wall is valid, so
             ' it is checked again.
             If Not ModuloCalcoli.ControllaMuro(gp_murind) Then
-                MessageBox.Show("Posizione del muro " & gp_murnom(gp_murind) & " non valida." & _
+                MessageBox.Show("Posizione del muro " & gp_murnom(gp_punmur(gp_murind)) & " non valida." & _
                                  vbCr + vbLf + "Non verrà considerato in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Else
-                MessageBox.Show("Posizione del muro " & gp_murnom(gp_murind) & " valida." & _
+                MessageBox.Show("Posizione del muro " & gp_murnom(gp_punmur(gp_murind)) & " valida." & _
                                 vbCr + vbLf + "Verrà considerato in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If
@@ -548,37 +548,34 @@ Partial Public Class Principale
             If (result = Windows.Forms.DialogResult.Yes) Then
                 'elimina il carico
                 ModuloCalcoli.CancellaRisultati(True)
-                EliminaTipoCarico(gp_carsel)
-                CadDisegnaTutto(False)
             ElseIf result = Windows.Forms.DialogResult.No Then
                 'esci senza fare niente
                 Exit Sub
             End If
-        Else
-            'azzera...
-            EliminaTipoCarico(gp_carsel)
-            CadDisegnaTutto(False)
+        End If
+        'azzera...
+        EliminaTipoCarico(gp_carsel)
+        CadDisegnaTutto(False)
 
-            ' Only in this branch is the list refilled. If the last load was deleted, a default
-            ' load "Carico 1" is rebuilt at index 0, so gp_numcar stays at least 1.
-            If gp_numcar = 0 Then
-                gp_numcar = 1
-                gp_caratt(0) = False
-                gp_nomcar(0) = "Carico 1"
-                gp_colcar(0) = Drawing.Color.Coral
-                gp_tipcar(0) = 1
-                gp_durcar(0) = DurataCarico.permanente
-                gp_xinizi(0) = 10
-                gp_xfinal(0) = 20
-                gp_qinizi(0) = 1
-                gp_qfinal(0) = 1.2
-                gp_inserx(0) = 1
-                gp_insery(0) = 0
-                gp_yinizi(0) = 50
-                gp_yfinal(0) = 50
-                gp_dircar(0) = DirezCarico.normale
-                gp_inccar(0) = 30
-            End If
+        ' If the last load was deleted, a default load "Carico 1" is rebuilt at index 0, so
+        ' gp_numcar stays at least 1.
+        If gp_numcar = 0 Then
+            gp_numcar = 1
+            gp_caratt(0) = False
+            gp_nomcar(0) = "Carico 1"
+            gp_colcar(0) = Drawing.Color.Coral
+            gp_tipcar(0) = 1
+            gp_durcar(0) = DurataCarico.permanente
+            gp_xinizi(0) = 10
+            gp_xfinal(0) = 20
+            gp_qinizi(0) = 1
+            gp_qfinal(0) = 1.2
+            gp_inserx(0) = 1
+            gp_insery(0) = 0
+            gp_yinizi(0) = 50
+            gp_yfinal(0) = 50
+            gp_dircar(0) = DirezCarico.normale
+            gp_inccar(0) = 30
         End If
     End Sub
 
@@ -598,10 +595,10 @@ Partial Public Class Principale
             ' Step validity is checked again after a confirmed edit, like walls and reinforced
             ' earth.
             If Not ModuloCalcoli.ControllaGradonatura(gp_graind) Then
-                MessageBox.Show("Posizione della gradonatura " & gp_granom(gp_graind) & " non valida." & _
+                MessageBox.Show("Posizione della gradonatura " & gp_granom(gp_pungra(gp_graind)) & " non valida." & _
                                 vbCr + vbLf + "Non verrà considerata in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Else
-                MessageBox.Show("Posizione della gradonatura " & gp_granom(gp_graind) & " valida." & _
+                MessageBox.Show("Posizione della gradonatura " & gp_granom(gp_pungra(gp_graind)) & " valida." & _
                                 vbCr + vbLf + "Verrà considerata in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If

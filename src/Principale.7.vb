@@ -114,6 +114,7 @@ Partial Public Class Principale
             If g_dp.NomeFile = g_dp.NomeNuovoFile Then
 
                 SalvaConNomeToolStripMenuItem_Click(sender, e)
+                If g_dp.NomeFile = g_dp.NomeNuovoFile Then Exit Sub
 
             Else
 
@@ -124,13 +125,11 @@ Partial Public Class Principale
 
             End If
 
-            ' Backups are removed only on the Yes path, after saving.
-            backUpEliminaTutti()
-
         End If
 
         ' Reached on both Yes and No: the current data is replaced by the example data.
         GeneraDatiEsempio()
+        backUpEliminaTutti()
 
         CadDisegnaTutto()
 
@@ -160,6 +159,7 @@ Partial Public Class Principale
             If g_dp.NomeFile = g_dp.NomeNuovoFile Then
 
                 SalvaConNomeToolStripMenuItem_Click(sender, e)
+                If g_dp.NomeFile = g_dp.NomeNuovoFile Then Exit Sub
 
             Else
 
@@ -168,11 +168,10 @@ Partial Public Class Principale
 
             End If
 
-            backUpEliminaTutti()
-
         End If
 
         GeneraDatiEsempio()
+        backUpEliminaTutti()
 
         CadDisegnaTutto()
 
@@ -196,6 +195,7 @@ Partial Public Class Principale
         If ris Then
 
             Me.Text = g_dp.IntestazioneProgramma()
+            backUpEliminaTutti()
 
             ' Drawing is suspended only while the scale is recomputed. It is switched back on
             ' before the full redraw below, so that redraw runs with drawing enabled.
@@ -239,6 +239,7 @@ Partial Public Class Principale
         If ris Then
 
             Me.Text = g_dp.IntestazioneProgramma()
+            backUpEliminaTutti()
 
             m_minicad.CadSospendiDisegno = True
             CadImpostaScala()

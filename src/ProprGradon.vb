@@ -48,7 +48,7 @@ Public Class ProprGradon
         'inclinaz
         num_inclinazione.NumValore = gp_grainc(gp_pungra(gp_graind))
         'peso
-        num_peso.NumValore = UMis.ConvertiPesoDiVolume(gp_grapes(gp_pungra(gp_graind)), UMis.UnitaPesoDiVolume.kg_m3, UMis.UnitaPesoDiVolume.t_m3)
+        num_peso.NumValore = UMis.ConvertiPesoDiVolume(gp_grapes(gp_pungra(gp_graind)), UMis.UnitaPesoDiVolume.kN_m3, UMis.UnitaPesoDiVolume.kg_m3)
         'editing controllo coord inclinazione
         rb_blocca.Checked = True
         rb_ascissa.Checked = False

@@ -59,4 +59,19 @@ Public Class AnnullaTest
         Assert.False(fm.Annulla.Enabled)
     End Sub
 
+    ''' <summary>After Nuovo (No) and after Apri there is nothing of the previous project to undo.</summary>
+    <Fact>
+    Public Sub J5_DopoNuovoEApriNienteDaAnnullare()
+        Dim fm As Principale = Programma.Avvia()
+        Dim nome As String = IO.Path.Combine(DialoghiFile.Cartella(), "annulla_apri.gpd")
+        Programma.Esegui(Sub() Programma.Clic(fm, "SalvaConNomeToolStripMenuItem_Click"), DialoghiFile.RispondiFile(nome, DialogResult.Yes))
+        Programma.Esegui(Sub() Programma.Clic(fm, "CoordinateFaldaToolStripMenuItem_Click"), Programma.Rispondi(DialogResult.OK))
+        Programma.Esegui(Sub() Programma.Clic(fm, "NuovoToolStripMenuItem_Click"), Programma.Rispondi(DialogResult.No))
+        Assert.False(fm.Annulla.Enabled)
+        Programma.Esegui(Sub() Programma.Clic(fm, "CoordinateFaldaToolStripMenuItem_Click"), Programma.Rispondi(DialogResult.OK))
+        Programma.Esegui(Sub() Programma.Clic(fm, "Apri_Click"), DialoghiFile.RispondiFile(nome, DialogResult.No))
+        Assert.Equal(nome, g_dp.NomeFile)
+        Assert.False(fm.Annulla.Enabled)
+    End Sub
+
 End Class

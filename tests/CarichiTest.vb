@@ -81,6 +81,19 @@ Public Class CarichiTest
         Assert.Equal({"Non sono stati definiti carichi."}, Programma.Messaggi.ToArray())
     End Sub
 
+    ''' <summary>With results, Cancella carico on the last load leaves no load, as without results.</summary>
+    <Fact>
+    Public Sub J20_CancellaUltimoCaricoConRisultatiPoiEliminaCarichi()
+        Dim fm As Principale = Programma.Avvia()
+        gp_calces = True
+        Muovi(fm, 15.0, 15.3)
+        Programma.Esegui(Sub()
+                             Programma.Clic(fm, "CancellaCaricoToolStripMenuItem_Click")
+                             Programma.Clic(fm, "EliminaCarichiToolStripMenuItem_Click")
+                         End Sub, Programma.Rispondi(DialogResult.Yes))
+        Assert.Equal("Non sono stati definiti carichi.", Programma.Messaggi.Last())
+    End Sub
+
     '--- helpers: the user's typing and mouse on the program's own controls ---
 
     Friend Shared Function Ctl(Of T As Control)(ByVal f As Control, ByVal nome As String) As T

@@ -230,6 +230,55 @@ Public Class InterventiTest
         Assert.Equal(50.0 / 1.5, dfs, 6)
     End Sub
 
+    ''' <summary>Proprietà muro on a placed Muro 2 names Muro 2.</summary>
+    <Fact>
+    Public Sub J21_ProprMuroNominaIlTipoDelMuroPosto()
+        Dim fm As Principale = Programma.Avvia()
+        Programma.Esegui(Sub() Rilascia(fm, InsIntervento.muro, 1, 45.0, 5.0), Programma.Rispondi(DialogResult.OK))
+        Dim p As G2dPunto = Trova(fm, "tipo=muro|indice=0|", 40, 48, 4, 12)
+        CarichiTest.Muovi(fm, p.x, p.y)
+        Programma.Esegui(Sub() Programma.Clic(fm, "ProprietàMuroToolStripMenuItem_Click"),
+                         Function(f, testo)
+                             If testo IsNot Nothing Then Return DialogResult.OK
+                             Programma.Clic(f, "Conferma_Click")
+                             Return DialogResult.None
+                         End Function)
+        Assert.StartsWith("Posizione del muro Muro 2 ", Programma.Messaggi.Single())
+    End Sub
+
+    ''' <summary>Proprietà gradonatura shows the unit weight (20 kN/m3) as Gradonature does, in kg/m3.</summary>
+    <Fact>
+    Public Sub J24_ProprGradonMostraIlPesoComeGradonature()
+        Dim fm As Principale = Programma.Avvia()
+        Programma.Esegui(Sub() Rilascia(fm, InsIntervento.gradonatura, 0, 26.0, 9.0), Programma.Rispondi(DialogResult.OK))
+        Dim p As G2dPunto = Trova(fm, "tipo=gradonatura|indice=0|", 26, 32, 9, 14)
+        CarichiTest.Muovi(fm, p.x, p.y)
+        Dim peso As Double = -1
+        Programma.Esegui(Sub() Programma.Clic(fm, "ProprietàGradonaturaToolStripMenuItem_Click"),
+                         Function(f, testo)
+                             peso = CarichiTest.Ctl(Of CtrNumero)(f, "num_peso").NumValore
+                             Return DialogResult.Cancel
+                         End Function)
+        Assert.Equal(20.0 * 1000.0 / 9.80665, peso, 6)
+    End Sub
+
+    ''' <summary>Gradone 1 pressed and dragged at once across Gradone 2: Gradone 1 is the row dragged.</summary>
+    <Fact>
+    Public Sub J24_SiTrascinaLaRigaPremuta()
+        Dim fm As Principale = Programma.Avvia()
+        Programma.Clic(fm, "InterventiToolStripMenuItem_Click")
+        Dim lb As ListBox = CarichiTest.Ctl(Of ListBox)(Application.OpenForms.OfType(Of Interventi)().Last(), "lb_interventi")
+        ' Esc, posted from another thread as Mono's drag loop reads keys, ends the drag once it has started.
+        Dim msg As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg"), h As IntPtr = lb.Handle
+        Dim posta As MethodInfo = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+        Dim premi As Action(Of String, Integer) = Sub(ev, riga) GetType(Control).GetMethod(ev, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lb, New Object() {New MouseEventArgs(MouseButtons.Left, 1, lb.GetItemRectangle(riga).X + 5, lb.GetItemRectangle(riga).Y + 5, 0)})
+        Using esc As New Threading.Timer(Sub(o) posta.Invoke(Nothing, New Object() {h, [Enum].ToObject(msg, &H100), New IntPtr(27), IntPtr.Zero}), Nothing, 300, 300)
+            premi("OnMouseDown", 2)     ' Gradone 1
+            premi("OnMouseMove", 3)     ' on Gradone 2, where Mono's list has moved its selection
+        End Using
+        Assert.Equal(2, gp_intind)
+    End Sub
+
     '--- helpers ---
 
     ''' <summary>Inserisci > Interventi, type tipo, Modifica: compila fills the dialog, then Conferma.</summary>

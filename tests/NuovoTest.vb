@@ -53,4 +53,13 @@ Public Class NuovoTest
         Assert.EndsWith(g_dp.NomeNuovoFile, fm.Text)
     End Sub
 
+    ''' <summary>Yes, then Cancel in the Save As dialog: nothing is saved and the project stays as it was.</summary>
+    <Fact>
+    Public Sub J2_NuovoConSiEAnnullaSalvaConNomeLasciaIlProgetto()
+        Dim fm As Principale = Programma.Avvia()
+        gp_nomstr(0) = "Modificato"
+        Programma.Esegui(Sub() Programma.Clic(fm, "NuovoToolStripMenuItem_Click"), Programma.Rispondi(DialogResult.Yes))
+        Assert.Equal("Modificato", gp_nomstr(0))
+    End Sub
+
 End Class
