@@ -105,7 +105,7 @@ Public Class InserimentoStrati
             Me.Close()
         ElseIf Module1.gp_profil = Module1.InserimStrati.impdiseg Then
             Dim dxfLettoreGeometria As New OmniaIS.DXFLettoreGeometria
-            ' If the DXF file is not opened, the dialog stays open without a message.
+            ' If the DXF file is not opened (cancelled, or not readable: ProgApriDXF says so), the dialog stays open.
             If Not Module1.g_dp.ProgApriDXF(OpenFileDialog1, dxfLettoreGeometria, False) Then Return
             If ImportaStratiDaDxf(dxfLettoreGeometria, CB_ImpDxfOrigine.Checked, True) Then
                 Me.DialogResult = Windows.Forms.DialogResult.OK

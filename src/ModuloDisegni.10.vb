@@ -8,10 +8,10 @@ Partial Public Module ModuloDisegni
     ''' before each bar. vx is drawn from the origin as the horizontal axis.
     ''' </summary>
     Sub DisegnaGrafico(ByVal dis As ICadDisegno, ByVal vx As G2dVettore, ByVal larg As Double, ByVal int As Double)
-        Dim nm_allinSopraDx As New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Basso)
-        Dim nm_allinBasso As New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Alto)
-        Dim nm_allinCentr As New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Alto)
-        Dim nm_allinSopra As New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Basso)
+        Dim nm_allinSopraDx As New G2d.Allineamento(G2d.AllinOriz.Destra, G2d.AllinVert.Alto)
+        Dim nm_allinBasso As New G2d.Allineamento(G2d.AllinOriz.Destra, G2d.AllinVert.Basso)
+        Dim nm_allinCentr As New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Basso)
+        Dim nm_allinSopra As New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Alto)
         Dim vetFsMAXbishop() As Double, vetFsMINbishop() As Double
         ' Slots run from 1 to 9, and index 0 is never used because c is incremented before each
         ' assignment. A slot that no enabled method fills keeps the Double default of 0.
@@ -112,7 +112,7 @@ Partial Public Module ModuloDisegni
 
 
         Dim stile1 As CadStileRetino = dis.Stili.AggiungiStileRetino(True)
-        stile1.Riempimento.Tipo = CadDatiTinta.TipoRetino.Solido
+        stile1.Riempimento.Tipo = CadDatiTinta.TipoRetino.RetinoVuoto
         Dim stile As CadStileTratto = dis.Stili.AggiungiStileTratto(0.1F, True)
         ' A text height of 1.5 is in drawing units. Labels keep this size whatever scala is, so on
         ' tall charts they stay small next to the bars.
@@ -152,8 +152,8 @@ Partial Public Module ModuloDisegni
             dis.AggiungiTesto(nm_pt1C, String.Format("{0:n3}", vetFsMAXbishop(1)), 0, nm_allinCentr, "Fs(1)Max", Color.Black)
         End If
 
-        ' Both the min and max bars start at the same baseline, width and x range. The min bar is
-        ' added after the max bar, so when min ≤ max it covers the lower part of the max bar in a
+        ' Both the min and max bars start at the same baseline, width and x range. The bars are
+        ' not filled, so when min ≤ max the min bar's top is a line across the max bar, drawn in a
         ' lighter shade of the same hue.
         Dim nm_pt5 As New G2dPunto(int + larg, vetFsMINbishop(1) * scala)
         Dim nm_pt3C As New G2dPunto(int + larg / 2, vetFsMINbishop(1) * scala)

@@ -760,9 +760,9 @@ Partial Module ModuloDisegni
 
         ' etichette
         Dim st As CadStileTesto = dis.Stili.AggiungiStileTesto(3, "Arial", True)
-        dis.AggiungiTesto(px.Traslato(pta / 2, 0), "X", 0, New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centro), "", Color.Red)
+        dis.AggiungiTesto(px.Traslato(pta / 2, 0), "X", 0, New G2d.Allineamento(G2d.AllinOriz.Destra, G2d.AllinVert.Centro), "", Color.Red)
         dis.AggiungiTesto(py.Traslato(0, pta / 2), "Y", 0, New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Basso), "", Color.Green)
-        dis.AggiungiTesto(po.Traslato(-pta / 2, -pta / 2), "O", 0, New G2d.Allineamento(G2d.AllinOriz.Destra, G2d.AllinVert.Alto), "", Color.Black)
+        dis.AggiungiTesto(po.Traslato(-pta / 2, -pta / 2), "O", 0, New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Alto), "", Color.Black)
 
     End Sub
 
@@ -803,7 +803,7 @@ Partial Module ModuloDisegni
         Dim dr As Double = DimensioneVertici()
 
         Dim st As CadStileTesto = dis.Stili.AggiungiStileTesto(CSng(AltezzaTestoVertici(dr)), "Arial", True)
-        Dim alv As New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Basso)
+        Dim alv As New G2d.Allineamento(G2d.AllinOriz.Destra, G2d.AllinVert.Basso)
         Dim aln As New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Centro)
 
         For i = i0 To i1
@@ -866,7 +866,7 @@ Partial Module ModuloDisegni
         If nv <= 0 Then Exit Sub
 
         Dim st As CadStileTesto = dis.Stili.AggiungiStileTesto(CSng(AltezzaTestoVertici(dr)), "Arial", True)
-        Dim alv As New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Basso)
+        Dim alv As New G2d.Allineamento(G2d.AllinOriz.Destra, G2d.AllinVert.Basso)
         Dim aln As New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Centro)
 
         If indice Or coord Then

@@ -239,7 +239,7 @@ Namespace OmniaIS
                 Dim ox As Single = 0, oy As Single = 0
                 Select Case al.Orizzontale
                     Case G2d.AllinOriz.Centro : ox = -sz.Width / 2
-                    Case G2d.AllinOriz.Destra : ox = -sz.Width
+                    Case G2d.AllinOriz.Sinistra : ox = -sz.Width
                 End Select
                 Select Case al.Verticale
                     Case G2d.AllinVert.Centro : oy = -sz.Height / 2
@@ -389,11 +389,11 @@ Namespace OmniaIS
                             al = New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Alto)
                             pt = Reale(qf.X, qf.Y + tacca + 1)
                         Else
-                            al = New G2d.Allineamento(G2d.AllinOriz.Destra, G2d.AllinVert.Centro)
+                            al = New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centro)
                             pt = Reale(qf.X - tacca - 2, qf.Y)
                         End If
                         If pr.Angolo <> 0 Then
-                            al = New G2d.Allineamento(If(orizzontale, G2d.AllinOriz.Destra, G2d.AllinOriz.Centro), If(orizzontale, G2d.AllinVert.Centro, G2d.AllinVert.Alto))
+                            al = New G2d.Allineamento(If(orizzontale, G2d.AllinOriz.Sinistra, G2d.AllinOriz.Centro), If(orizzontale, G2d.AllinVert.Centro, G2d.AllinVert.Alto))
                         End If
                         DisegnaTesto(g, v.ToString("F" & dec), pt, pr.Angolo, al, PixelDaMm(h), pr.ColoreEffettivo, Nothing)
                     End If

@@ -218,7 +218,7 @@ Namespace OmniaIS
                     RaiseEvent ISNumTextChanged(Me, EventArgs.Empty)
                 Else
                     MostraValore()
-                    Segnala(MSG_RIFIUTATO)
+                    If Not SegnalatoDalForm() Then Segnala(MSG_RIFIUTATO)
                 End If
             Finally
                 m_inConferma = False
@@ -228,6 +228,17 @@ Namespace OmniaIS
 #End Region
 
 #Region "Segnalazione del rifiuto"
+
+        ''' <summary>True se il gestore del form ha segnalato il rifiuto da sé, con un proprio ErrorProvider sulla casella.</summary>
+        Private Function SegnalatoDalForm() As Boolean
+            Dim f As Form = FindForm()
+            If f Is Nothing Then Return False
+            For Each fi As Reflection.FieldInfo In f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)
+                Dim ep As ErrorProvider = TryCast(fi.GetValue(f), ErrorProvider)
+                If ep IsNot Nothing AndAlso ep.GetError(Me) <> "" Then Return True
+            Next
+            Return False
+        End Function
 
         Private Sub Segnala(ByVal messaggio As String)
             Select Case m_segnala

@@ -249,6 +249,12 @@ Namespace OmniaIS
             m_sporco = True
             If Not m_sospendi Then Invalidate()
         End Sub
+
+        ''' <summary>Il fondo è nel buffer: un nuovo colore lo fa ridisegnare.</summary>
+        Protected Overrides Sub OnBackColorChanged(e As EventArgs)
+            ModelloModificato()
+            MyBase.OnBackColorChanged(e)
+        End Sub
 #End Region
 
 #Region "Proprietà del designer"

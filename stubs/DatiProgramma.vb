@@ -596,7 +596,7 @@ Namespace OmniaIS
 
 #Region "DXF e stampa"
 
-        ''' <summary>Chiede un file DXF e lo legge nel lettore dato. True se letto.</summary>
+        ''' <summary>Chiede un file DXF e lo legge nel lettore dato. True se letto; un file che non si legge come DXF è segnalato.</summary>
         Public Function ProgApriDXF(ByVal ofd As OpenFileDialog, ByVal lettore As DXFLettoreGeometria, ByVal b As Boolean) As Boolean
             ofd.Filter = "File DXF (*.dxf)|*.dxf|Tutti i file (*.*)|*.*"
             ofd.FilterIndex = 1
@@ -605,7 +605,8 @@ Namespace OmniaIS
             ofd.InitialDirectory = m_dirlavoro
             If ofd.ShowDialog() <> DialogResult.OK Then Return False
             Try
-                Return lettore.Leggi(ofd.FileName)
+                If lettore.Leggi(ofd.FileName) Then Return True
+                Throw New InvalidDataException("Il file non è un disegno DXF leggibile.")
             Catch ex As Exception
                 MostraErrore("Errore nella lettura del file " & ofd.FileName & ".", ex)
                 Return False

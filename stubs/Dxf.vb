@@ -189,7 +189,7 @@ Namespace OmniaIS
             Dim ha As Integer = 0, va As Integer = 0
             Select Case al.Orizzontale
                 Case G2d.AllinOriz.Centro : ha = 1
-                Case G2d.AllinOriz.Destra : ha = 2
+                Case G2d.AllinOriz.Sinistra : ha = 2
             End Select
             Select Case al.Verticale
                 Case G2d.AllinVert.Alto : va = 3
@@ -374,7 +374,7 @@ Namespace OmniaIS
                 Linea(q, qt, col)
                 If ss Is Nothing OrElse ss.Visibile Then
                     Dim pt As G2dPunto = If(orizzontale, New G2dPunto(q.x, q.y - tacca * 1.5), New G2dPunto(q.x - tacca * 1.5, q.y))
-                    Dim al As G2d.Allineamento = If(orizzontale, New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Alto), New G2d.Allineamento(G2d.AllinOriz.Destra, G2d.AllinVert.Centro))
+                    Dim al As G2d.Allineamento = If(orizzontale, New G2d.Allineamento(G2d.AllinOriz.Centro, G2d.AllinVert.Alto), New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centro))
                     Testo(pt, v.ToString("F" & dec, CultureInfo.CurrentCulture), h, pr.Angolo, al, col)
                 End If
                 v += pr.Passo

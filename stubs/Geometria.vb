@@ -8,8 +8,8 @@ Namespace OmniaIS
     Public Class G2d
 
         ''' <summary>
-        ''' Allineamento orizzontale di un testo: Sinistra = il punto di inserimento è sul bordo
-        ''' sinistro del testo (il testo corre verso destra), Centro = al centro, Destra = sul bordo destro.
+        ''' Lato del punto di inserimento su cui sta il testo: Sinistra = testo a sinistra del punto (il
+        ''' punto sul bordo destro del testo), Centro = centrato, Destra = testo a destra (punto sul bordo sinistro).
         ''' </summary>
         Public Enum AllinOriz
             Sinistra = 0
@@ -18,9 +18,8 @@ Namespace OmniaIS
         End Enum
 
         ''' <summary>
-        ''' Posizione verticale del testo rispetto al punto di inserimento: Alto = testo sopra il
-        ''' punto (il bordo inferiore del testo sul punto), Centro = centrato, Basso = testo sotto il
-        ''' punto (il bordo superiore sul punto).
+        ''' Bordo del testo sul punto di inserimento: Alto = bordo superiore (testo sotto il punto),
+        ''' Centro = centrato, Basso = bordo inferiore (testo sopra il punto).
         ''' </summary>
         Public Enum AllinVert
             Alto = 0
@@ -462,10 +461,14 @@ Namespace OmniaIS
             End Get
         End Property
 
-        ''' <summary>Punto i; fuori dai limiti la lettura dà l'origine (i chiamanti leggono Punto(Numero)).</summary>
+        ''' <summary>
+        ''' Punto i; fuori dai limiti la lettura fallisce (FunzChiudi intercetta il secondo punto mancante
+        ''' di Misura distanza), salvo il primo punto di un insieme vuoto, che dà l'origine
+        ''' (CalcolaSuperficieGener lo legge per una superficie che non incontra il terreno).
+        ''' </summary>
         Public Property Punto(i As Integer) As G2dPunto
             Get
-                If i < 0 OrElse i >= m_punti.Count Then Return G2dPunto.Zero
+                If i = 0 AndAlso m_punti.Count = 0 Then Return G2dPunto.Zero
                 Return m_punti(i)
             End Get
             Set(value As G2dPunto)

@@ -372,4 +372,47 @@ Public Class RisultatiTest
         Assert.NotNull(pagina)
     End Sub
 
+    ''' <summary>Dark (text or line) pixels of bmp in the rectangle x1..x2, y1..y2.</summary>
+    Private Shared Function Scuri(ByVal bmp As Bitmap, ByVal x1 As Integer, ByVal x2 As Integer, ByVal y1 As Integer, ByVal y2 As Integer) As Integer
+        Dim n As Integer = 0
+        For x As Integer = Math.Max(0, x1) To Math.Min(bmp.Width - 1, x2)
+            For y As Integer = Math.Max(0, y1) To Math.Min(bmp.Height - 1, y2)
+                Dim c As Color = bmp.GetPixel(x, y)
+                If CInt(c.R) + c.G + c.B < 250 Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    <Fact>
+    Public Sub I19_ScalaColoriEConfrontoFsEtichetteSeparate()
+        Dim fm As Principale = Analizza(bishop:=True)
+        Esegui(fm, "SuperficiFsToolStripMenuItem_Click")
+        Esegui(fm, "OttimizzaToolStripMenuItem_Click")
+        ' Lowest band as DisegnaScalaColori lays it out: "(n=p%)" ends half a band (10 mm) left of it.
+        Dim xmin, ymin, xmax, ymax As Double
+        CalcolaLimiti(xmin, ymin, xmax, ymax)
+        Dim hson As Double = Math.Min(Math.Max(xmax - xmin, ymax - ymin) / 70, 0.17)
+        Dim lun As Double = fm.m_minicad.CadLunghezzaRealeDaFoglio(10)
+        Dim p As Point = fm.m_minicad.CadPuntoFormDaReale(xmax + 20 * hson - lun / 2, ymin + 20 * hson + lun / 5)
+        Dim banda As Point = fm.m_minicad.CadPuntoFormDaReale(xmax + 20 * hson, ymin + 20 * hson + lun / 5)
+        Dim bmp As Bitmap = fm.m_minicad.CadImmagineBitmap(0)
+        Assert.True(Scuri(bmp, p.X - 40, p.X - 2, p.Y - 3, p.Y + 3) > 0)
+        Assert.Equal(0, Scuri(bmp, p.X + 2, banda.X - 8, p.Y - 3, p.Y + 3))
+        ' Confronto Fs (2 methods: bars 60 wide after a gap of 30): the method name hangs below the
+        ' baseline, the bar is not filled.
+        Dim sotto As Integer, fondo, dentro As Color
+        Azioni("ConfrontaFs") = Sub(f)
+                                    Dim mc As CtrMiniCad = CType(f, ConfrontaFs).mnc_fs
+                                    Dim b As Bitmap = mc.CadImmagineBitmap(0)
+                                    Dim q As Point = mc.CadPuntoFormDaReale(60, 0)
+                                    sotto = Scuri(b, q.X - 10, q.X + 10, q.Y + 3, q.Y + 12)
+                                    fondo = mc.BackColor
+                                    dentro = b.GetPixel(q.X, q.Y - 20)
+                                End Sub
+        Esegui(fm, "ConfrontoFsToolStripMenuItem_Click")
+        Assert.True(sotto > 0)
+        Assert.Equal(fondo.ToArgb(), dentro.ToArgb())
+    End Sub
+
 End Class

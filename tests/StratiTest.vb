@@ -293,4 +293,14 @@ Public Class StratiTest
         Assert.Equal("(0,11) (0,15) (22,15.5) (40,5) (30,8) (20,9) (16,11)", Vertici(0))
     End Sub
 
+    <Fact>
+    Public Sub I19_ImportaDxfDiUnFileNonDxfDiceCheNonSiLegge()
+        Dim fm As Principale = Programma.Avvia()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "i19_non_dxf.dxf")
+        IO.File.WriteAllText(file, "Non e' un disegno." & vbLf)
+        ImportaDxf(fm, file, False)
+        Assert.StartsWith("Errore nella lettura del file " & file & ".", Programma.Messaggi.Single())
+        Assert.Equal(2, gp_numstra)
+    End Sub
+
 End Class

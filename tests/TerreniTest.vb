@@ -98,4 +98,20 @@ Public Class TerreniTest
         Assert.Equal({"1", "Terreno 3", "2200", "2300", "0.05", "22"}, visti)
     End Sub
 
+    <Fact>
+    Public Sub I19_ValoreRifiutatoDalFormConIlSoloSegnoDelForm()
+        Dim fm As Principale = Programma.Avvia()
+        Dim testo As String = Nothing, mostrato As String = Nothing, segni As Integer
+        Terreni(fm, Sub(pt)
+                        Scrivi(pt.num_pesosecco, "-1")
+                        testo = pt.Err_prov.GetError(pt.num_pesosecco)
+                        mostrato = pt.num_pesosecco.Text
+                        ' error icons shown beside the box
+                        segni = pt.num_pesosecco.Parent.Controls.Cast(Of Control)().Count(Function(c) c.Visible AndAlso c.GetType().Name = "ErrorWindow")
+                    End Sub, "Annulla_Click")
+        Assert.Equal("Valore non corretto", testo)
+        Assert.NotEqual("-1", mostrato)
+        Assert.Equal(1, segni)
+    End Sub
+
 End Class

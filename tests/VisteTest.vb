@@ -85,4 +85,32 @@ Public Class VisteTest
         Assert.Equal(Color.LightGray, fm.BackColor)
     End Sub
 
+    ''' <summary>Paints the drawing control as its window does, into a bitmap.</summary>
+    Private Shared Function Dipinto(ByVal mc As CtrMiniCad) As Bitmap
+        Dim bmp As New Bitmap(mc.ClientSize.Width, mc.ClientSize.Height)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            GetType(Control).GetMethod("OnPaint", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(mc, New Object() {New PaintEventArgs(g, mc.ClientRectangle)})
+        End Using
+        Return bmp
+    End Function
+
+    <Fact>
+    Public Sub I19_ColoreMiniCadSubitoSulDisegno()
+        Dim fm As Principale = Programma.Avvia()
+        Assert.Equal(fm.m_minicad.BackColor.ToArgb(), Dipinto(fm.m_minicad).GetPixel(30, 30).ToArgb())
+        ' Strumenti > Colore MiniCad: the next paint shows the new background, no other redraw needed.
+        Programma.Esegui(Sub() Programma.Clic(fm, "ColoreMiniCadToolStripMenuItem_Click"), ConColore(Function() fm.dlg_colore, Color.LightGray))
+        Assert.Equal(Color.LightGray.ToArgb(), Dipinto(fm.m_minicad).GetPixel(30, 30).ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub I19_MisuraDistanzaConUnSoloPuntoNumeroPuntiNonValido()
+        Dim fm As Principale = Programma.Avvia()
+        Programma.Clic(fm, "MisuraDistanzaToolStripMenuItem_Click")
+        ClicCad(fm, 20, 15)
+        ' Enter with one point: the second point is missing, FunzChiudi catches it (no distance to the origin).
+        Programma.Esegui(Sub() Tasto(fm, Keys.Enter), Programma.Rispondi(DialogResult.OK))
+        Assert.Equal("Numero punti non valido.", Programma.Messaggi.Single())
+    End Sub
+
 End Class
