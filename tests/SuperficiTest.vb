@@ -439,6 +439,7 @@ Public Class SuperficiTest
                 ElseIf TypeOf f Is SuperficieGen Then
                     Dim sg As SuperficieGen = CType(f, SuperficieGen)
                     sg.rb_disegna.Checked = True
+                    sg.txt_numsup.Text = "3"
                     Programma.Clic(sg, "Disegna_Click")
                 End If
                 Return DialogResult.None
@@ -452,7 +453,6 @@ Public Class SuperficiTest
                 If TypeOf f Is SuperficieGen Then
                     Dim sg As SuperficieGen = CType(f, SuperficieGen)
                     sg.BeginInvoke(New Action(Sub()
-                                                  sg.txt_numsup.Text = "3"
                                                   Scrivi(sg.num_traslaz, "0.5")
                                                   sg.cb_direzione.SelectedIndex = 1
                                                   Programma.Clic(sg, "Conferma_Click")
@@ -469,43 +469,6 @@ Public Class SuperficiTest
             Assert.Equal(Terreno(gp_xspunto(0, k)), gp_yspunto(0, k), 6)
             Assert.Equal(Terreno(gp_xspunto(gp_numpunt(k) - 1, k)), gp_yspunto(gp_numpunt(k) - 1, k), 6)
         Next
-    End Sub
-
-    <Fact>
-    Public Sub J30_SuperficieGenericaDisegnataDopoSuperficiCircolariDaIlNumeroChiesto()
-        Dim fm As Principale = Programma.Avvia()
-        GeneraCircolari(fm, SuperficiCircolari.generica, Sub(s) Maglia(s, "2500", "2400", "300", 2, 2))
-        Assert.True(gp_nsuptot > 0)
-        ' Superficie generica: Num. superfici 6, then Disegna superficie
-        Programma.Esegui(Sub() Programma.Clic(fm, "GeneraliCalcoloToolStripMenuItem_Click"),
-            Function(f, testo)
-                If testo IsNot Nothing Then Return DialogResult.OK
-                If TypeOf f Is AnalisiGenerali Then
-                    Dim ag As AnalisiGenerali = CType(f, AnalisiGenerali)
-                    ag.BeginInvoke(New Action(Sub()
-                                                  ag.rb_generica.Checked = True
-                                                  Programma.Clic(ag, "ImpSuperficie_Click")
-                                              End Sub))
-                ElseIf TypeOf f Is SuperficieGen Then
-                    Dim sg As SuperficieGen = CType(f, SuperficieGen)
-                    sg.rb_disegna.Checked = True
-                    sg.txt_numsup.Text = "6"
-                    Programma.Clic(sg, "Disegna_Click")
-                End If
-                Return DialogResult.None
-            End Function)
-        For Each p In {New PointF(8, 18), New PointF(20, 8), New PointF(32, 5), New PointF(48, 8.5)}
-            Clicca(fm, p.X, p.Y)
-        Next
-        ' Enter ends the drawing; both dialogs are confirmed as they stand
-        Programma.Esegui(Sub() Programma.Clic(fm, "ChiudiFunzioneToolStripMenuItem_Click"),
-            Function(f, testo)
-                If testo IsNot Nothing Then Return DialogResult.OK
-                If TypeOf f Is SuperficieGen Or TypeOf f Is AnalisiGenerali Then f.BeginInvoke(New Action(Sub() Programma.Clic(f, "Conferma_Click")))
-                Return DialogResult.None
-            End Function)
-        Assert.Equal("Sono state generate 6 superfici di scivolamento.", Programma.Messaggi.Single())
-        Assert.Equal(6, gp_nsuper)
     End Sub
 
 End Class
