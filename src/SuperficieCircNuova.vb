@@ -239,6 +239,7 @@ Public Class SuperficieCircNuova
         ' drawing, in cm.
         If e.ValoreNuovo <= d_xmax * 100 Then
             e.ConsentiModifica = True
+            Err.SetError(num_xorigine, "")
             Module1.gp_xorigi = OmniaIS.UMis.ConvertiLunghezza(e.ValoreNuovo, OmniaIS.UMis.UnitaLunghezza.cm, OmniaIS.UMis.UnitaLunghezza.metro)
         Else
             Err.SetError(num_xorigine, "Valore non compreso nei limiti del disegno")
@@ -250,6 +251,7 @@ Public Class SuperficieCircNuova
         ' drawing.
         If e.ValoreNuovo >= d_ymin * 100 Then
             e.ConsentiModifica = True
+            Err.SetError(num_yorigine, "")
             Module1.gp_yorigi = OmniaIS.UMis.ConvertiLunghezza(e.ValoreNuovo, OmniaIS.UMis.UnitaLunghezza.cm, OmniaIS.UMis.UnitaLunghezza.metro)
         Else
             Err.SetError(num_yorigine, "Valore non compreso nei limiti del disegno")
@@ -259,6 +261,7 @@ Public Class SuperficieCircNuova
         ' A step of zero or less is refused, so the centre grid always advances.
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
+            Err.SetError(num_xpasso, "")
             Module1.gp_xpasso = OmniaIS.UMis.ConvertiLunghezza(e.ValoreNuovo, OmniaIS.UMis.UnitaLunghezza.cm, OmniaIS.UMis.UnitaLunghezza.metro)
         Else
             Err.SetError(num_xpasso, "Il passo deve essere maggiore di zero")
@@ -267,6 +270,7 @@ Public Class SuperficieCircNuova
     Private Sub num_ypasso_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles num_ypasso.ISNumTextChanging
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
+            Err.SetError(num_ypasso, "")
             Module1.gp_ypasso = OmniaIS.UMis.ConvertiLunghezza(e.ValoreNuovo, OmniaIS.UMis.UnitaLunghezza.cm, OmniaIS.UMis.UnitaLunghezza.metro)
         Else
             Err.SetError(num_ypasso, "Il passo deve essere maggiore di zero")
@@ -325,6 +329,7 @@ Public Class SuperficieCircNuova
     Private Sub num_raggio_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles num_raggio.ISNumTextChanging
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
+            Err.SetError(num_raggio, "")
             Module1.gp_raggio = OmniaIS.UMis.ConvertiLunghezza(e.ValoreNuovo, OmniaIS.UMis.UnitaLunghezza.cm, OmniaIS.UMis.UnitaLunghezza.metro)
         Else
             Err.SetError(num_raggio, "Il raggio deve essere maggiore di zero")
@@ -356,6 +361,7 @@ Public Class SuperficieCircNuova
         ' The radius increment must be strictly positive, as the radius must be.
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
+            Err.SetError(num_raggioincr, "")
             Module1.gp_raginc = OmniaIS.UMis.ConvertiLunghezza(e.ValoreNuovo, OmniaIS.UMis.UnitaLunghezza.cm, OmniaIS.UMis.UnitaLunghezza.metro)
         Else
             Err.SetError(num_raggioincr, "Il raggio deve essere maggiore di zero")
@@ -390,6 +396,7 @@ Public Class SuperficieCircNuova
         ModuleStrati.CalcolaLimiti(d_xmin, d_ymin, d_xmax, d_ymax)
         If e.ValoreNuovo >= d_xmin * 100 And e.ValoreNuovo <= d_xmax * 100 Then
             e.ConsentiModifica = True
+            Err.SetError(num_xp1, "")
             Module1.gp_x1punt = OmniaIS.UMis.ConvertiLunghezza(e.ValoreNuovo, OmniaIS.UMis.UnitaLunghezza.cm, OmniaIS.UMis.UnitaLunghezza.metro)
         Else
             Err.SetError(num_xp1, "Valore non compreso nei limiti del disegno")
@@ -443,6 +450,7 @@ Public Class SuperficieCircNuova
         ' P2 must also lie strictly to the right of x1, in addition to the drawing limits.
         If e.ValoreNuovo >= d_xmin * 100 And e.ValoreNuovo <= d_xmax * 100 And e.ValoreNuovo > Module1.gp_x1punt Then
             e.ConsentiModifica = True
+            Err.SetError(num_xp2, "")
             Module1.gp_x2punt = OmniaIS.UMis.ConvertiLunghezza(e.ValoreNuovo, OmniaIS.UMis.UnitaLunghezza.cm, OmniaIS.UMis.UnitaLunghezza.metro)
         Else
             Err.SetError(num_xp2, "Valore non compreso nei limiti del disegno")

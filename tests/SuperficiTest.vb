@@ -111,10 +111,17 @@ Public Class SuperficiTest
     <Fact>
     Public Sub J28_MagliaGenericaCreaUnCentroPerNodoEUnCerchioPerRaggio()
         Dim fm As Principale = Programma.Avvia()
+        Dim rifiuto As String = Nothing, dopo As String = Nothing
         GeneraCircolari(fm, SuperficiCircolari.generica, Sub(s)
+                                                            ' a refused step, then the valid grid: the form's mark goes
+                                                            Scrivi(s.num_xpasso, "0")
+                                                            rifiuto = s.Err.GetError(s.num_xpasso)
                                                             Maglia(s, "2500", "2400", "300", 4, 3)
+                                                            dopo = s.Err.GetError(s.num_xpasso)
                                                             Raggio(s, "2000", "100", 3)
                                                         End Sub)
+        Assert.Equal("Il passo deve essere maggiore di zero", rifiuto)
+        Assert.Equal("", dopo)
         Assert.Equal(12, gp_ncentri)
         Assert.Equal(31.0, gp_xcentro(6), 6)    ' node (2, 1)
         Assert.Equal(27.0, gp_ycentro(6), 6)
