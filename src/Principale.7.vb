@@ -142,44 +142,11 @@ Partial Public Class Principale
         Me.Text = g_dp.IntestazioneProgramma()
 
     End Sub
+    ''' <summary>
+    ''' Toolbar button and menu item share one handler, so both behave the same way.
+    ''' </summary>
     Private Sub Nuovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Nuovo.Click
-
-        Dim result As DialogResult
-
-        result = System.Windows.Forms.MessageBox.Show("Salvare le mofiche a " & g_dp.NomeFile & "?", g_dp.TitoloProg, _
-                                                      MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning, _
-                                                      MessageBoxDefaultButton.Button1)
-
-        ' Same sequence as NuovoToolStripMenuItem_Click: Cancel aborts, Yes saves first, No
-        ' discards.
-        If result = MsgBoxResult.Cancel Then Exit Sub
-
-        If result = Windows.Forms.DialogResult.Yes Then
-
-            If g_dp.NomeFile = g_dp.NomeNuovoFile Then
-
-                SalvaConNomeToolStripMenuItem_Click(sender, e)
-                If g_dp.NomeFile = g_dp.NomeNuovoFile Then Exit Sub
-
-            Else
-
-                FileSalva(g_dp.NomeFile)
-                g_dp.DatiModificati = False
-
-            End If
-
-        End If
-
-        GeneraDatiEsempio()
-        backUpEliminaTutti()
-
-        CadDisegnaTutto()
-
-        cb_metodi.Visible = False
-        sb_pan1.Text = "Nessuna normativa selezionata"
-
-        Me.Text = g_dp.IntestazioneProgramma()
-
+        NuovoToolStripMenuItem_Click(sender, e)
     End Sub
     Private Sub ApriToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ApriToolStripMenuItem.Click
         'Apre file giaccio
@@ -210,8 +177,8 @@ Partial Public Class Principale
             gp_calces = False
 
             cb_metodi.Visible = False
-            ' The same captions appear in Apri_Click and NormativaToolStripMenuItem_Click. Keep
-            ' all three Select blocks in step when a standard is added.
+            ' The same captions appear in NormativaToolStripMenuItem_Click. Keep both Select
+            ' blocks in step when a standard is added.
             Select Case gp_norma
                 Case Norma.dm88
                     sb_pan1.Text = "Normativa selezionata: D.M. 1988 + D.M. 1996"
@@ -227,42 +194,11 @@ Partial Public Class Principale
         End If
 
     End Sub
+    ''' <summary>
+    ''' Toolbar button and menu item share one handler, so both behave the same way.
+    ''' </summary>
     Private Sub Apri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Apri.Click
-        'Apre file giaccio
-        'Dati modificati vero per inizializzare minicad
-        g_dp.DatiModificati = True
-
-        Dim ris As Boolean = g_dp.ProgApriFile(Me.OpenFileDialog1, SaveFileDialog1, _
-                                               New SubStr(AddressOf FileApri), New SubStr(AddressOf FileSalva), _
-                                               True, True)
-
-        If ris Then
-
-            Me.Text = g_dp.IntestazioneProgramma()
-            backUpEliminaTutti()
-
-            m_minicad.CadSospendiDisegno = True
-            CadImpostaScala()
-            m_minicad.CadSospendiDisegno = False
-
-            CadDisegnaTutto(True)
-
-            gp_calces = False
-
-            cb_metodi.Visible = False
-            Select Case gp_norma
-                Case Norma.dm88
-                    sb_pan1.Text = "Normativa selezionata: D.M. 1988 + D.M. 1996"
-                Case Norma.ec7
-                    sb_pan1.Text = "Normativa selezionata: Eurocodice 7 + Ordinanza 3274"
-                Case Norma.ntc08
-                    sb_pan1.Text = "Normativa selezionata: Nuove Norme Tecniche 2008"
-                Case Else
-                    sb_pan1.Text = "Nessuna normativa selezionata"
-            End Select
-
-
-        End If
+        ApriToolStripMenuItem_Click(sender, e)
     End Sub
     Private Sub SalvaConNomeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalvaConNomeToolStripMenuItem.Click
 
