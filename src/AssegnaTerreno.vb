@@ -93,7 +93,10 @@ Public Class AssegnaTerreno
         End If
 
 
+        fnt.Dispose()
+
         ' Stampa caratteristiche
+        sf_tit.Dispose()
         sf_tit = New StringFormat(StringFormatFlags.NoWrap)
         sf_tit.Alignment = StringAlignment.Near
         sf_tit.LineAlignment = StringAlignment.Center
@@ -102,7 +105,7 @@ Public Class AssegnaTerreno
         ' Property text is a fifth of the band height, e.g. 59 / 5 = 11.8 px, so its lines fit the
         ' row.
         fnt = New Font("Times new roman", rectTerreno.Height / 5, FontStyle.Regular, GraphicsUnit.Pixel)
-        rectTerreno = New RectangleF(rectTerreno.Right, rectTerreno.Y, rect.Width - rectTerreno.Width, rect.Height)
+        rectTerreno = New RectangleF(rectTerreno.Right, rectTerreno.Y, rect.Right - rectTerreno.Right, rect.Height)
         If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
             gfx.DrawString(t.TestoCaratteristiche1 + vbCrLf + vbCrLf + t.TestoCaratteristiche2, fnt, _
                 SystemBrushes.HighlightText, rectTerreno, sf_tit)
@@ -112,6 +115,7 @@ Public Class AssegnaTerreno
         End If
 
         b.Dispose()
+        fnt.Dispose()
         sf_tit.Dispose()
 
     End Sub
