@@ -263,10 +263,10 @@ Public Class BloccoTirante
         pa1 = New G2dPunto(pa6.x - 2 * Sqrt(gp_tirare(i) / PI) * Sin(inc), pa6.y - 2 * Sqrt(gp_tirare(i) / PI) * Cos(inc))
         pa2 = New G2dPunto(pa1.x - 2 * Sqrt(gp_tirare(i) / PI) * Sin(inc), pa1.y - 2 * Sqrt(gp_tirare(i) / PI) * Cos(inc))
         pe7 = New G2dPunto(xs - 3 * Sqrt(gp_tirare(i) / PI) * Sin(inc), ys - 3 * Sqrt(gp_tirare(i) / PI) * Cos(inc))
-        ' dec1 is the half-width the bulb adds beyond Sqrt(tirare), e.g. tirdia = 0.2 and tirare =
-        ' 0.0004 give dec1 = 0.09. It is negative when tirdia < Sqrt(tirare). dec2 makes the bulb
+        ' dec1 is the half-width the bulb adds beyond the 2r tendon, e.g. tirdia = 0.4 and tirare =
+        ' 0.01*PI give dec1 = 0.1. It is negative when tirdia < 2r. dec2 makes the bulb
         ' overhang pa5 by dec1.
-        dec1 = 0.5 * (gp_tirdia(i) - Sqrt(gp_tirare(i)))
+        dec1 = 0.5 * (gp_tirdia(i) - 2 * Sqrt(gp_tirare(i) / PI))
         dec2 = dec1 + gp_tirsig(i)
         pr3 = New G2dPunto(pa4.x + dec1 * Sin(inc), pa4.y + dec1 * Cos(inc))
         pr4 = New G2dPunto(pr3.x + dec2 * Cos(inc), pr3.y - dec2 * Sin(inc))
@@ -613,7 +613,7 @@ Public Class BloccoRinterro
         End If
         ' If the denominator is zero, Double division yields Infinity or NaN instead of throwing,
         ' and pd carries that value.
-        acos = (p2.y - (pb.x - p2.x) * Tan(gp_riniso(i) * fa) - pb.y) / (Cos(gp_riniva(i) * fa) + Sin(gp_riniva(i) * fa) * Tan(gp_riniso(i) * fa))
+        acos = (p2.y - (pb.x - p2.x) * Tan(gp_riniso(i) * fa) - pb.y) / (Cos(gp_riniva(i) * fa) - Sin(gp_riniva(i) * fa) * Tan(gp_riniso(i) * fa))
         pd = New G2dPunto(pb.x - acos * Sin(gp_riniva(i) * fa), pb.y + acos * Cos(gp_riniva(i) * fa))
 
         orpol = New G2dPoligono(4)
