@@ -110,7 +110,7 @@ Public Class CarattStrisce
 
         ' There is one slice fewer than posts, because slice i spans posts i and i+1. A stale
         ' selection, or one made while gp_datast is True, falls back to the first slice.
-        If gp_palsce > gp_numpal - 1 Or gp_datast = True Then gp_palsce = 0
+        If gp_palsce > gp_numpal - 2 Or gp_datast = True Then gp_palsce = 0
         'disegna striscia
         DisegnaStrisciaGeom(gp_palsce)
         'riempe combo
