@@ -473,6 +473,7 @@ Public Class Carichi
     End Sub
 
     Private Sub rb_datastierax_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_datastierax.CheckedChanged
+        If b_eventoff = True Then Exit Sub
         If rb_datastierax.Checked Then
             gp_inserx(NomeCar.SelectedIndex) = 0
             ' The ordinates group is enabled before the check, so it stays enabled even when the
@@ -568,6 +569,7 @@ Public Class Carichi
     End Sub
 
     Private Sub rb_datastieray_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rb_datastieray.CheckedChanged
+        If b_eventoff = True Then Exit Sub
         If rb_datastieray.Checked Then
             gp_insery(NomeCar.SelectedIndex) = 0
             ' Same check as for x; the y mode is stored before the warning, and the early return
@@ -641,10 +643,9 @@ Public Class Carichi
             num_inclcarico.Enabled = False
             lab_inclcarico.Enabled = False
 
-            ' These checks read the load last chosen in Assegna (gp_carsel), which may differ from
-            ' the one shown in NomeCar.
-            If gp_inserx(gp_carsel) = 0 And gp_insery(gp_carsel) = 0 Then
-                MessageBox.Show("Direzione del carico non disponibile nella modalità di inserimento di x e di y da tastiera.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            ' These checks read the load shown in NomeCar.
+            If gp_inserx(NomeCar.SelectedIndex) = 0 And gp_insery(NomeCar.SelectedIndex) = 0 Then
+                If Not b_eventoff Then MessageBox.Show("Direzione del carico non disponibile nella modalità di inserimento di x e di y da tastiera.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 ' With both coordinates typed, the normal direction has no usable input, so all
                 ' the coordinate boxes are disabled.
                 Me.num_xiniziale.Enabled = False
@@ -661,14 +662,14 @@ Public Class Carichi
             num_inclcarico.Enabled = False
             lab_inclcarico.Enabled = False
 
-            If gp_inserx(gp_carsel) = 0 And gp_insery(gp_carsel) = 0 Then
+            If gp_inserx(NomeCar.SelectedIndex) = 0 And gp_insery(NomeCar.SelectedIndex) = 0 Then
                 Me.num_xiniziale.Enabled = True
                 Me.num_yiniziale.Enabled = True
-                If gp_tipcar(gp_carsel) = 1 Then
+                If gp_tipcar(NomeCar.SelectedIndex) = 1 Then
                     Me.num_xfinale.Enabled = True
                     Me.num_yfinale.Enabled = True
                 End If
-            ElseIf gp_inserx(gp_carsel) = 1 Then
+            ElseIf gp_inserx(NomeCar.SelectedIndex) = 1 Then
                 Me.num_xiniziale.Enabled = False
                 Me.num_yiniziale.Enabled = False
                 Me.num_xfinale.Enabled = False
@@ -683,14 +684,14 @@ Public Class Carichi
             num_inclcarico.Enabled = False
             lab_inclcarico.Enabled = False
 
-            If gp_inserx(gp_carsel) = 0 And gp_insery(gp_carsel) = 0 Then
+            If gp_inserx(NomeCar.SelectedIndex) = 0 And gp_insery(NomeCar.SelectedIndex) = 0 Then
                 Me.num_xiniziale.Enabled = True
                 Me.num_yiniziale.Enabled = True
-                If gp_tipcar(gp_carsel) = 1 Then
+                If gp_tipcar(NomeCar.SelectedIndex) = 1 Then
                     Me.num_xfinale.Enabled = True
                     Me.num_yfinale.Enabled = True
                 End If
-            ElseIf gp_inserx(gp_carsel) = 1 Then
+            ElseIf gp_inserx(NomeCar.SelectedIndex) = 1 Then
                 Me.num_xiniziale.Enabled = False
                 Me.num_yiniziale.Enabled = False
                 Me.num_xfinale.Enabled = False
@@ -704,10 +705,10 @@ Public Class Carichi
             gp_dircar(NomeCar.SelectedIndex) = DirezCarico.inclinato
             num_inclcarico.Enabled = True
             lab_inclcarico.Enabled = True
-            If gp_inserx(gp_carsel) = 0 And gp_insery(gp_carsel) = 0 Then
+            If gp_inserx(NomeCar.SelectedIndex) = 0 And gp_insery(NomeCar.SelectedIndex) = 0 Then
                 Me.num_xiniziale.Enabled = True
                 Me.num_yiniziale.Enabled = True
-                If gp_tipcar(gp_carsel) = 1 Then
+                If gp_tipcar(NomeCar.SelectedIndex) = 1 Then
                     Me.num_xfinale.Enabled = True
                     Me.num_yfinale.Enabled = True
                 End If
@@ -736,7 +737,7 @@ Public Class Carichi
             Exit Sub
         End If
 
-        ' gp_carsel is read by the direction handlers and by DefinsciDaTastiera.
+        ' gp_carsel is read by DefinsciDaTastiera.
         gp_carsel = NomeCar.SelectedIndex
         If gp_inserx(gp_carsel) = 0 And gp_insery(gp_carsel) = 0 And gp_dircar(gp_carsel) = DirezCarico.normale Then
             MessageBox.Show("Direzione del carico non disponibile nella modalità di inserimento di x e di y da tastiera.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
