@@ -120,10 +120,10 @@ Public Class ConfrontaFs
         SaveFileDialog1.FileName = "*.jpg"
 
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim bmp As Bitmap
-            bmp = mnc_fs.CadImmagineBitmap(1200)
-            ' The file is always written as JPEG, whatever filter or extension the user picked.
-            bmp.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Using bmp As Bitmap = mnc_fs.CadImmagineBitmap(1200)
+                ' The file is always written as JPEG, whatever filter or extension the user picked.
+                bmp.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            End Using
         End If
     End Sub
 
