@@ -389,6 +389,8 @@ Public Class CoordinateStrati
         Else
             'azionamento senza selezione riga: elimina ultimo punto
             gp_punstr(ist) -= 1
+            'Aggiorna polilinea
+            ModuleStrati.ChiudiPolilineaStrato(ist)
         End If
 
         b_eventoff = True
@@ -422,7 +424,7 @@ Public Class CoordinateStrati
 
                     'coordinate del dominio
                     gp_punstr(ist) = Math.Min(npun, 199)
-                    For i = 0 To npun - 1
+                    For i = 0 To gp_punstr(ist) - 1
                         gp_xistra(i, ist) = UMis.ConvertiLunghezza(Double.Parse(strPaste(i, 0)), UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.metro)
                         gp_yistra(i, ist) = UMis.ConvertiLunghezza(Double.Parse(strPaste(i, 1)), UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.metro)
                     Next
