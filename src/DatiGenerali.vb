@@ -136,7 +136,7 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_impresa, "")
 
         If txt_impresa.Text.Length > 0 Then
-            Err_prov.Dispose()
+            Err_prov.SetError(txt_impresa, "")
             gp_nomimp = txt_impresa.Text
         Else
             Err_prov.SetError(txt_impresa, "Testo corto")
@@ -148,7 +148,7 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_committente, "")
 
         If txt_committente.Text.Length > 0 Then
-            Err_prov.Dispose()
+            Err_prov.SetError(txt_committente, "")
             gp_nomcom = txt_committente.Text
         Else
             Err_prov.SetError(txt_committente, "Testo corto")
@@ -159,7 +159,7 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_progetto, "")
 
         If txt_progetto.Text.Length > 0 Then
-            Err_prov.Dispose()
+            Err_prov.SetError(txt_progetto, "")
             gp_proget = txt_progetto.Text
         Else
             Err_prov.SetError(txt_progetto, "Testo corto")
@@ -170,7 +170,7 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_progettista, "")
 
         If txt_progettista.Text.Length > 0 Then
-            Err_prov.Dispose()
+            Err_prov.SetError(txt_progettista, "")
             gp_nompro = txt_progettista.Text
         Else
             Err_prov.SetError(txt_progettista, "Testo corto")
@@ -181,7 +181,7 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_direttore, "")
 
         If txt_direttore.Text.Length > 0 Then
-            Err_prov.Dispose()
+            Err_prov.SetError(txt_direttore, "")
             gp_dirett = txt_direttore.Text
         Else
             Err_prov.SetError(txt_direttore, "Testo corto")
@@ -192,7 +192,7 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_localita, "")
 
         If txt_localita.Text.Length > 0 Then
-            Err_prov.Dispose()
+            Err_prov.SetError(txt_localita, "")
             gp_luoges = txt_localita.Text
         Else
             Err_prov.SetError(txt_localita, "Testo corto")
@@ -203,7 +203,7 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_posizione, "")
 
         If txt_posizione.Text.Length > 0 Then
-            Err_prov.Dispose()
+            Err_prov.SetError(txt_posizione, "")
             gp_posizi = txt_posizione.Text
         Else
             Err_prov.SetError(txt_posizione, "Testo corto")
@@ -330,6 +330,10 @@ Public Class DatiGenerali
             MessageBox.Show("Operazione non consentita in modalità DEMO", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
+        If gp_numfoto >= gp_fifoto.Length OrElse gp_numfoto >= bk_fifoto.Length Then
+            MessageBox.Show("Numero massimo di foto raggiunto", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
         With ApriFile
             .CheckFileExists = True
             .ShowReadOnly = False
@@ -367,9 +371,13 @@ Public Class DatiGenerali
         ' whose file no longer exists also leaves it blank.
         If gp_scfoto <> -1 Then
             If System.IO.File.Exists(gp_fifoto(gp_scfoto)) Then
-                Mima = System.Drawing.Image.FromFile(gp_fifoto(gp_scfoto))
-                DisegnaImmagineCentrata(Gra, Mima, rettangolo)
-                Mima.Dispose()
+                Try
+                    Mima = System.Drawing.Image.FromFile(gp_fifoto(gp_scfoto))
+                    DisegnaImmagineCentrata(Gra, Mima, rettangolo)
+                    Mima.Dispose()
+                Catch ex As Exception
+                    ' An unreadable image file also leaves the preview blank.
+                End Try
             End If
         End If
 
