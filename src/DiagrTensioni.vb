@@ -199,7 +199,7 @@ Public Class DiagrTensioni
                     End If
                     W = W + pfw + Up
                     t_jan_c(r) = gp_x_jc(r + 1) - gp_x_jc(r)
-                    a2N(r) = (W + pfw + Up + t_jan_c(r) - (1 / fscel) * (cc * H - pressidr * H * Tan(phi)) * Sin(tgalf)) / (Cos(tgalf) + (1 / fscel) * Sin(tgalf) * Tan(phi))
+                    a2N(r) = (W + t_jan_c(r) - (1 / fscel) * (cc * H - pressidr * H * Tan(phi)) * Sin(tgalf)) / (Cos(tgalf) + (1 / fscel) * Sin(tgalf) * Tan(phi))
                 ElseIf gp_metodo = MetodiStrisce.morgprice Then
                     If gp_suprot = SuperficiRottura.circolare Then
                         fscel = gp_fsmorpri(gp_supsel(gp_censel), gp_censel)
@@ -227,7 +227,7 @@ Public Class DiagrTensioni
 
             ElseIf tab_tensioni.SelectedIndex = 1 Then
                 If gp_metodo = MetodiStrisce.fellenius Then
-                    a2T(r) = W * Sin(tgalf) - pressidr * H
+                    a2T(r) = W * Sin(tgalf)
                 ElseIf gp_metodo = MetodiStrisce.bishop Then
                     fscel = gp_fsbishop(gp_supsel(gp_censel), gp_censel)
                     ' T depends on N, so N is recomputed on this tab too: T = (c l + N tan phi) /
@@ -250,7 +250,7 @@ Public Class DiagrTensioni
                     End If
                     W = W + pfw + Up
                     t_jan_c(r) = gp_x_jc(r + 1) - gp_x_jc(r)
-                    a2N(r) = (W + pfw + Up + t_jan_c(r) - (1 / fscel) * (cc * H - pressidr * H * Tan(phi)) * Sin(tgalf)) / (Cos(tgalf) + (1 / fscel) * Sin(tgalf) * Tan(phi))
+                    a2N(r) = (W + t_jan_c(r) - (1 / fscel) * (cc * H - pressidr * H * Tan(phi)) * Sin(tgalf)) / (Cos(tgalf) + (1 / fscel) * Sin(tgalf) * Tan(phi))
                     a2T(r) = (1 / fscel) * (cc * H + (a2N(r)) * Tan(phi))
                 ElseIf gp_metodo = MetodiStrisce.morgprice Then
                     If gp_suprot = SuperficiRottura.circolare Then
@@ -509,6 +509,7 @@ Public Class DiagrTensioni
             Dim bmp1 As Bitmap
             bmp1 = mnc_n.CadImmagineBitmap(1200)
             bmp1.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            bmp1.Dispose()
         End If
     End Sub
 
@@ -554,6 +555,7 @@ Public Class DiagrTensioni
             Dim bmp1 As Bitmap
             bmp1 = mnc_t.CadImmagineBitmap(1200)
             bmp1.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            bmp1.Dispose()
         End If
     End Sub
 
