@@ -323,16 +323,22 @@ Public Class Falda
             Exit Sub
         End If
 
+        If nrig > 50 Then
+            MessageBox.Show("Raggiunto il numero massimo di punti", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+
         lValori = AppAppunti.CSVIncolla
         lValori = gri_falda.GriTraduciValoriStringhe(lValori)
 
         ' The pasted rows replace the whole line rather than being appended.
-        gp_npfalda = nrig
+        gp_npfalda = 0
         For i = 0 To nrig - 1
             ' Clipboard cells use the same times-100 scale as the grid. Double.Parse throws on
             ' non-numeric text, and Incolla_Click reports it.
             gp_xfalda(i) = Double.Parse(lValori(i, 0)) / 100
             gp_yfalda(i) = Double.Parse(lValori(i, 1)) / 100
+            gp_npfalda = i + 1
         Next
 
         bt_elipunto.Location = New Point(32, 207)
