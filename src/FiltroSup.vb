@@ -146,7 +146,7 @@ Public Class FiltroSup
         ' The numeric-control handlers do not check m_beventoff, so any error they set while the
         ' value is loaded is cleared here.
         Err_prov.SetError(num_xvalle, "")
-        If gp_ascmon <= MinPunto Then
+        If gp_ascmon >= MinPunto Then
             num_xmonte.NumValore = UMis.ConvertiLunghezza(gp_ascmon, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.cm)
         Else : num_xmonte.NumValore = UMis.ConvertiLunghezza(MinPunto, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.cm)
         End If
