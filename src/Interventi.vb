@@ -50,9 +50,11 @@ Public Class Interventi
             lb_interventi.Items.Add(New InterventoLista(InsIntervento.palificata, i))
         Next
         lb_interventi.EndUpdate()
-        ' gp_intind must index an existing row here. It holds the row last dragged, so that row is
+        ' gp_intind holds the row last dragged. When it indexes an existing row, that row is
         ' selected again after a rebuild.
-        lb_interventi.SelectedItem = lb_interventi.Items(gp_intind)
+        If gp_intind >= 0 AndAlso gp_intind < lb_interventi.Items.Count Then
+            lb_interventi.SelectedItem = lb_interventi.Items(gp_intind)
+        End If
         b_eventoff = False
     End Sub
 
@@ -65,36 +67,41 @@ Public Class Interventi
         Dim b_agg As Boolean = False 'necessita aggiornamento
         If m_punint = InsIntervento.gradonatura Then
             'gradonatura
-            Dim ins_gra As New Gradonature
-            ' Each editor signals a change with DialogResult.Yes. Any other result leaves the list
-            ' as it was.
-            If ins_gra.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
-                b_agg = True
-            End If
+            Using ins_gra As New Gradonature
+                ' Each editor signals a change with DialogResult.Yes. Any other result leaves the list
+                ' as it was.
+                If ins_gra.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
+                    b_agg = True
+                End If
+            End Using
         ElseIf m_punint = InsIntervento.muro Then
             'muri
-            Dim ins_mur As New Muri
-            If ins_mur.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
-                b_agg = True
-            End If
+            Using ins_mur As New Muri
+                If ins_mur.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
+                    b_agg = True
+                End If
+            End Using
         ElseIf m_punint = InsIntervento.palificata Then
             'palificata
-            Dim ins_pal As New Paratie
-            If ins_pal.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
-                b_agg = True
-            End If
+            Using ins_pal As New Paratie
+                If ins_pal.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
+                    b_agg = True
+                End If
+            End Using
         ElseIf m_punint = InsIntervento.terrarinf Then
             'terra rinforzata
-            Dim ins_ter As New TerreRinforzate
-            If ins_ter.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
-                b_agg = True
-            End If
+            Using ins_ter As New TerreRinforzate
+                If ins_ter.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
+                    b_agg = True
+                End If
+            End Using
         ElseIf m_punint = InsIntervento.tirante Then
             'tirante
-            Dim ins_tir As New Tiranti
-            If ins_tir.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
-                b_agg = True
-            End If
+            Using ins_tir As New Tiranti
+                If ins_tir.ShowDialog(Me) = Windows.Forms.DialogResult.Yes Then
+                    b_agg = True
+                End If
+            End Using
         End If
         If b_agg Then
             AggiornaControlli()
