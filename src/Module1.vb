@@ -844,11 +844,11 @@ Public Module Module1
         Application.EnableVisualStyles()
         Application.DoEvents()
         Dim fm As Principale = New Principale()
-        ' Any exception escaping the message loop is caught and dropped, so Main returns normally.
+        ' Any exception escaping the message loop is caught and reported, so Main returns normally.
         Try
             Application.Run(fm)
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString(), g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -1842,6 +1842,13 @@ Public Module Module1
             gp_tirare(i) = gp_tirare(i - 1)
             gp_tirdia(i) = gp_tirdia(i - 1)
             gp_tirtir(i) = gp_tirtir(i - 1)
+            gp_tirtes(i) = gp_tirtes(i - 1)
+            gp_tirini(i) = gp_tirini(i - 1)
+            gp_tirter(i) = gp_tirter(i - 1)
+            gp_tirspt(i) = gp_tirspt(i - 1)
+            gp_tirpl(i) = gp_tirpl(i - 1)
+            gp_tirest(i) = gp_tirest(i - 1)
+            gp_tir_sptpl(i) = gp_tir_sptpl(i - 1)
             gp_tircol(i) = gp_tircol(i - 1)
         Next
         'mi ritrovo il Tirante indicizzato con indice = indice_aggiunta
@@ -1855,6 +1862,13 @@ Public Module Module1
             gp_tirare(ind) = gp_tirare(ind - 1)
             gp_tirdia(ind) = gp_tirdia(ind - 1)
             gp_tirtir(ind) = gp_tirtir(ind - 1)
+            gp_tirtes(ind) = gp_tirtes(ind - 1)
+            gp_tirini(ind) = gp_tirini(ind - 1)
+            gp_tirter(ind) = gp_tirter(ind - 1)
+            gp_tirspt(ind) = gp_tirspt(ind - 1)
+            gp_tirpl(ind) = gp_tirpl(ind - 1)
+            gp_tirest(ind) = gp_tirest(ind - 1)
+            gp_tir_sptpl(ind) = gp_tir_sptpl(ind - 1)
             gp_tircol(ind) = gp_tircol(ind - 1)
         Else
             ' Nomi tiranti [NomTir()].
@@ -1885,6 +1899,13 @@ Public Module Module1
             gp_tirare(i) = gp_tirare(i + 1)
             gp_tirdia(i) = gp_tirdia(i + 1)
             gp_tirtir(i) = gp_tirtir(i + 1)
+            gp_tirtes(i) = gp_tirtes(i + 1)
+            gp_tirini(i) = gp_tirini(i + 1)
+            gp_tirter(i) = gp_tirter(i + 1)
+            gp_tirspt(i) = gp_tirspt(i + 1)
+            gp_tirpl(i) = gp_tirpl(i + 1)
+            gp_tirest(i) = gp_tirest(i + 1)
+            gp_tir_sptpl(i) = gp_tir_sptpl(i + 1)
             gp_tircol(i) = gp_tircol(i + 1)
         Next
     End Sub
@@ -1980,6 +2001,7 @@ Public Module Module1
             gp_tercoe(i) = gp_tercoe(i - 1)
             gp_terang(i) = gp_terang(i - 1)
             gp_terpes(i) = gp_terpes(i - 1)
+            gp_terris(i) = gp_terris(i - 1)
             gp_tescoe(i) = gp_tescoe(i - 1)
             gp_tesang(i) = gp_tesang(i - 1)
             gp_tespes(i) = gp_tespes(i - 1)
@@ -2006,6 +2028,7 @@ Public Module Module1
             gp_tercoe(ind) = gp_tercoe(ind - 1)
             gp_terang(ind) = gp_terang(ind - 1)
             gp_terpes(ind) = gp_terpes(ind - 1)
+            gp_terris(ind) = gp_terris(ind - 1)
             gp_tescoe(ind) = gp_tescoe(ind - 1)
             gp_tesang(ind) = gp_tesang(ind - 1)
             gp_tespes(ind) = gp_tespes(ind - 1)
@@ -2049,6 +2072,7 @@ Public Module Module1
             gp_tercoe(i) = gp_tercoe(i + 1)
             gp_terang(i) = gp_terang(i + 1)
             gp_terpes(i) = gp_terpes(i + 1)
+            gp_terris(i) = gp_terris(i + 1)
             gp_tescoe(i) = gp_tescoe(i + 1)
             gp_tesang(i) = gp_tesang(i + 1)
             gp_tespes(i) = gp_tespes(i + 1)
@@ -2075,6 +2099,9 @@ Public Module Module1
             gp_riniso(i) = gp_riniso(i - 1)
             gp_rinbas(i) = gp_rinbas(i - 1)
             gp_rinalt(i) = gp_rinalt(i - 1)
+            gp_rincoe(i) = gp_rincoe(i - 1)
+            gp_rinatt(i) = gp_rinatt(i - 1)
+            gp_rinsat(i) = gp_rinsat(i - 1)
             gp_rinpes(i) = gp_rinpes(i - 1)
             gp_rincol(i) = gp_rincol(i - 1)
         Next
@@ -2087,6 +2114,9 @@ Public Module Module1
             gp_riniso(ind) = gp_riniso(ind - 1)
             gp_rinbas(ind) = gp_rinbas(ind - 1)
             gp_rinalt(ind) = gp_rinalt(ind - 1)
+            gp_rincoe(ind) = gp_rincoe(ind - 1)
+            gp_rinatt(ind) = gp_rinatt(ind - 1)
+            gp_rinsat(ind) = gp_rinsat(ind - 1)
             gp_rinpes(ind) = gp_rinpes(ind - 1)
             gp_rincol(ind) = gp_rincol(ind - 1)
         Else
@@ -2118,6 +2148,9 @@ Public Module Module1
             gp_riniso(i) = gp_riniso(i + 1)
             gp_rinbas(i) = gp_rinbas(i + 1)
             gp_rinalt(i) = gp_rinalt(i + 1)
+            gp_rincoe(i) = gp_rincoe(i + 1)
+            gp_rinatt(i) = gp_rinatt(i + 1)
+            gp_rinsat(i) = gp_rinsat(i + 1)
             gp_rinpes(i) = gp_rinpes(i + 1)
             gp_rincol(i) = gp_rincol(i + 1)
         Next
@@ -2134,6 +2167,7 @@ Public Module Module1
             gp_pallun(i) = gp_pallun(i - 1)
             gp_paldia(i) = gp_paldia(i - 1)
             gp_palint(i) = gp_palint(i - 1)
+            gp_palpes(i) = gp_palpes(i - 1)
             gp_palcoe(i) = gp_palcoe(i - 1)
             gp_palatt(i) = gp_palatt(i - 1)
             gp_palcol(i) = gp_palcol(i - 1)
@@ -2148,6 +2182,7 @@ Public Module Module1
             gp_pallun(ind) = gp_pallun(ind - 1)
             gp_paldia(ind) = gp_paldia(ind - 1)
             gp_palint(ind) = gp_palint(ind - 1)
+            gp_palpes(ind) = gp_palpes(ind - 1)
             gp_palcoe(ind) = gp_palcoe(ind - 1)
             gp_palatt(ind) = gp_palatt(ind - 1)
             gp_palcol(ind) = gp_palcol(ind - 1)
@@ -2182,6 +2217,7 @@ Public Module Module1
             gp_pallun(i) = gp_pallun(i + 1)
             gp_paldia(i) = gp_paldia(i + 1)
             gp_palint(i) = gp_palint(i + 1)
+            gp_palpes(i) = gp_palpes(i + 1)
             gp_palcoe(i) = gp_palcoe(i + 1)
             gp_palatt(i) = gp_palatt(i + 1)
             gp_palcol(i) = gp_palcol(i + 1)
