@@ -303,7 +303,7 @@ Partial Public Module ModuleStrati
                     For j = 0 To TrovaLimiteSuperiore.Numero - 1
                         If TrovaLimiteSuperiore.Punto(j).x > pungra.Vertice(0).x Or _
                            TrovaLimiteSuperiore.Punto(j).x = pungra.Vertice(0).x And TrovaLimiteSuperiore.Punto(j).y < pungra.Vertice(0).y Then
-                            While TrovaLimiteSuperiore.Punto(j).x <= pungra.Vertice(pungra.NumVertici - 1).x AndAlso j < TrovaLimiteSuperiore.Numero
+                            While j < TrovaLimiteSuperiore.Numero AndAlso TrovaLimiteSuperiore.Punto(j).x <= pungra.Vertice(pungra.NumVertici - 1).x
                                 TrovaLimiteSuperiore.Elimina(j)
                             End While
                             For i = 0 To pungra.NumVertici - 1
@@ -323,7 +323,7 @@ Partial Public Module ModuleStrati
                     For j = 0 To TrovaLimiteSuperiore.Numero - 1
                         If TrovaLimiteSuperiore.Punto(j).x > punrin.Vertice(0).x Or _
                            TrovaLimiteSuperiore.Punto(j).x = punrin.Vertice(0).x And TrovaLimiteSuperiore.Punto(j).y < punrin.Vertice(0).y Then
-                            While TrovaLimiteSuperiore.Punto(j).x <= punrin.Vertice(punrin.NumVertici - 1).x AndAlso j < TrovaLimiteSuperiore.Numero
+                            While j < TrovaLimiteSuperiore.Numero AndAlso TrovaLimiteSuperiore.Punto(j).x <= punrin.Vertice(punrin.NumVertici - 1).x
                                 TrovaLimiteSuperiore.Elimina(j)
                             End While
                             For i = 0 To punrin.NumVertici - 1
@@ -394,9 +394,9 @@ Partial Public Module ModuleStrati
         Dim q As G2dPunto, qa As G2dPunto
 
         For i_str = 0 To gp_numstra - 1
-            For i = 0 To gp_punstr(i_str) - 2
+            For i = 0 To gp_punstr(i_str) - 1
                 p = New G2dPunto(gp_xistra(i, i_str), gp_yistra(i, i_str))
-                If i < gp_punstr(i_str) - 2 Then
+                If i < gp_punstr(i_str) - 1 Then
                     pa = New G2dPunto(gp_xistra(i + 1, i_str), gp_yistra(i + 1, i_str))
                 Else
                     pa = New G2dPunto(gp_xistra(0, i_str), gp_yistra(0, i_str))
@@ -405,9 +405,9 @@ Partial Public Module ModuleStrati
                     If j <> i_str Then
                         ' VB evaluates the For bound once, so edges created by an insertion are
                         ' not revisited in this pass.
-                        For k = 0 To gp_punstr(j) - 2
+                        For k = 0 To gp_punstr(j) - 1
                             q = New G2dPunto(gp_xistra(k, j), gp_yistra(k, j))
-                            If k < gp_punstr(j) - 2 Then
+                            If k < gp_punstr(j) - 1 Then
                                 qa = New G2dPunto(gp_xistra(k + 1, j), gp_yistra(k + 1, j))
                             Else
                                 qa = New G2dPunto(gp_xistra(0, j), gp_yistra(0, j))
