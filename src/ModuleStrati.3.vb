@@ -460,10 +460,10 @@ Partial Public Module ModuleStrati
             End If
 
             'determinazione dei punti dei poligoni definiti dai paletti presenti sulle terre rinforzate
+            ' kkk is reset once per slice, so a block polygon found for an earlier block still
+            ' reaches ComponiPoligonoStrato.
+            kkk = 0
             For kt = 0 To gp_nter - 1
-                ' kkk is reset on every pass, so only the last block in the list decides whether a
-                ' block polygon reaches ComponiPoligonoStrato.
-                kkk = 0
                 If ControllaTerraRinforzata(kt) And gp_attint Then
                     kd = PuntiPalettoTerra(kt, iniz, pi, pc)
                     k1 = PuntiPalettoTerra(kt, iniz + 1, fp, fo)
@@ -513,7 +513,7 @@ Partial Public Module ModuleStrati
                             End If
                         End If
                     End If
-                Else
+                ElseIf kkk = 0 Then
                     pter = -1
                 End If
             Next kt
