@@ -269,7 +269,7 @@ Partial Public Module ModuleStrati
 
                 If ControllaTerraRinforzata(c) And gp_attint Then
                     'Ascisse dei punti limite tali da essere interni al prisma di spinta
-                    For i = 0 To gp_numpunt(isup)
+                    For i = 0 To gp_numpunt(isup) - 2
                         If vert1.x > gp_xspunto(i, isup) And vert1.x <= gp_xspunto(i + 1, isup) Then
                             ylim = TrovaYSuperficieGen(vert1.x, isup)
                             If Not Double.IsNaN(ylim) Then
@@ -303,8 +303,8 @@ Partial Public Module ModuleStrati
                             End If
                         End If
 
-                        pf1 = New G2dPunto(gp_xspunto(c, isup), gp_yspunto(c, isup))
-                        pf2 = New G2dPunto(gp_xspunto(c + 1, isup), gp_yspunto(c + 1, isup))
+                        pf1 = New G2dPunto(gp_xspunto(i, isup), gp_yspunto(i, isup))
+                        pf2 = New G2dPunto(gp_xspunto(i + 1, isup), gp_yspunto(i + 1, isup))
                         If G2d.IntersecaSegmenti(pter1, pter2, pf1, pf2, pint1, pint2) = 1 Then
                             AggiungiPaletto(pint1.x, pint1.y, False)
                         ElseIf G2d.IntersecaSegmenti(pter1, pter2, pf1, pf2, pint1, pint2) = 2 Then
@@ -643,6 +643,7 @@ Partial Public Module ModuleStrati
                     'npunter Ho 1  2   0               Ho 0  1
                     npunter = -1
                 End If
+                If npoligter > 0 Then Exit For
             Next
 
             ' The polygon count for the slice restarts at zero before the layer polygons are
