@@ -69,7 +69,7 @@ Partial Public Module ModuleStrati
             ElseIf yastrostr >= yastrofal - 0.01 And amstrostr >= amstrofal - 0.01 And yonderstrostr <= yonderstrofal + 0.01 And axstrostr <= axstrofal + 0.01 Then
                 'lo strato è completamente sotto al piano di scorrimento (caso raro)
                 AggiungiPoligonoStrato(istr, istrato, nverstr, xverstr, yverstr, True, False)
-            ElseIf yonderstrofal > yonderstrostr Or axstrofal > axstrostr Then
+            ElseIf yonderstrofal > yonderstrostr Or axstrofal > axstrostr Or (yonderstrofal >= yonderstrostr And axstrofal >= axstrostr) Then
                 'Caso 2
                 If yonderstrostr = yastrostr Then
                     'il profilo del pendio è caratterizzato da un primo tratto orizzontale
