@@ -129,13 +129,14 @@ Partial Public Module ModuleStrati
         Dim ipos As Integer, ipr As Integer
 
         ' A new x within 0.001 of an existing divider is a duplicate. Without haprec it is
-        ' dropped. With haprec only the x is replaced and the stored y is kept.
+        ' dropped. With haprec both the stored x and y are replaced.
         For ip = 0 To gp_numpal - 1
             If (Math.Abs(xp - gp_xpalet(ip)) < 0.001) Then
                 If Not haprec Then
                     Return
                 Else
                     gp_xpalet(ip) = xp
+                    gp_ypalet(ip) = yp
                     Return
                 End If
             End If
