@@ -108,6 +108,8 @@ Partial Public Module ModuloDisegni
             scala = 3.4
         ElseIf maxfs > 90 And maxfs <= 100 Then
             scala = 300 / 100
+        Else
+            scala = 300 / maxfs
         End If
 
 
@@ -179,6 +181,7 @@ Partial Public Module ModuloDisegni
         dis.AggiungiTesto(nm_pt7, vetStili(1), 0, nm_allinSopra, "Metodo", Color.Black)
         ' Same layout as bar 1, shifted by one gap and one width. With int = 5 and larg = 20, bar
         ' 2 spans 30 to 50.
+        If c > 1 Then
         Dim nm_pt8 As New G2dPunto(int * 2 + larg, 0)
         Dim nm_pt9 As New G2dPunto(int * 2 + larg * 2, 0)
         If vetFsMAXbishop(2) <> vetFsMINbishop(2) Then
@@ -211,6 +214,7 @@ Partial Public Module ModuloDisegni
         End If
         Dim nm_p9 As New G2dPunto(nm_p4C.x, 0)
         dis.AggiungiTesto(nm_p9, vetStili(2), 0, nm_allinSopra, "Metodo", Color.Black)
+        End If
         ' Each further bar sits inside the test for the one before it. Bar k is reached only when
         ' c > k - 1, meaning at least k methods are enabled.
         If c > 2 Then
