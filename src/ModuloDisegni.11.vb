@@ -67,6 +67,7 @@ Public Module ModuloDisegni
         ' The demo mark is right-aligned in the same rectangle, so it shares the contractor's
         ' line.
         If g_dp.DemoAttiva Then
+            sf.Dispose()
             sf = New StringFormat
             sf.Alignment = StringAlignment.Far
             sf.LineAlignment = StringAlignment.Near
@@ -77,6 +78,7 @@ Public Module ModuloDisegni
 
         g.DrawLine(pen, rct_txt.Left, rct_txt.Bottom, rct_txt.Left + rct_txt.Width, rct_txt.Bottom)
         ' The format is rebuilt because the demo branch replaced it with a right-aligned one.
+        sf.Dispose()
         sf = New StringFormat
         sf.Alignment = StringAlignment.Near
         sf.LineAlignment = StringAlignment.Near
@@ -126,6 +128,7 @@ Public Module ModuloDisegni
         ' A third of the footer height (about 3.3 mm) leaves room for the two credit lines.
         fnt = New Font("Arial", rct_intp.Height / 3, FontStyle.Regular, GraphicsUnit.Millimeter)
 
+        sf.Dispose()
         sf = New StringFormat
         sf.Alignment = StringAlignment.Near
         sf.LineAlignment = StringAlignment.Center
@@ -134,6 +137,7 @@ Public Module ModuloDisegni
         g.DrawString("  Software: IS GeoPendii" & ControlChars.CrLf + _
                      "  di Studio Esempio srl, Via Roma 1, 00100 Città - 000 0000000 - www.studioesempio.example", fnt, Brushes.DarkGreen, rct_intp, sf)
         fnt.Dispose()
+        sf.Dispose()
     End Sub
 
 End Module
