@@ -139,7 +139,7 @@ Partial Module ModuloDisegni
         Dim ps As CadStileQuota
 
         m = 2 * gp_ternel(ind)
-        p = New G2dPoligono(6 + m)
+        p = New G2dPoligono(2 + m)
         p.Vertice(0) = ga0
         p.Vertice(1) = ga1
 
@@ -209,7 +209,7 @@ Partial Module ModuloDisegni
         ' chosen so that p3 meets the top surface drawn from p1 with slope gp_riniso. Example with
         ' all angles 0, gp_rinalt 4 and gp_rinbas 6: p1 = (x0, y0+4), p2 = (x0+6, y0), h = 4, p3 =
         ' (x0+6, y0+4), a 6 by 4 rectangle.
-        Dim h As Double = (p1.y - (p2.x - p1.x) * Math.Tan(gp_riniso(ind) * pig) - p2.y) / (Math.Cos(gp_riniva(ind) * pig) + Math.Sin(gp_riniva(ind) * pig) * Math.Tan(gp_riniso(ind) * pig))
+        Dim h As Double = (p1.y - (p2.x - p1.x) * Math.Tan(gp_riniso(ind) * pig) - p2.y) / (Math.Cos(gp_riniva(ind) * pig) - Math.Sin(gp_riniva(ind) * pig) * Math.Tan(gp_riniso(ind) * pig))
         Dim p3 As New G2dPunto(p2.x - h * Math.Sin(gp_riniva(ind) * pig), p2.y + h * Math.Cos(gp_riniva(ind) * pig))
 
 
@@ -580,26 +580,28 @@ Partial Module ModuloDisegni
                 puntomaxverticefalda = i
             End If
         Next
+        Dim puntosucc1 As Integer = (puntomaxverticefalda + 1) Mod gp_npfalda
+        Dim puntosucc2 As Integer = (puntomaxverticefalda + 2) Mod gp_npfalda
 
         ' The water marker goes at the midpoint of the segment leaving the highest vertex when
         ' that segment spans more than 2 in x. Otherwise it goes at the midpoint of the following
         ' segment. The interpolated y is the mean of the two ends: (10, 8) and (16, 6) give (13,
         ' 7).
-        If Math.Abs(gp_xfalda(puntomaxverticefalda + 1) - gp_xfalda(puntomaxverticefalda)) > 2 Then
-            xminfalda = Math.Min(gp_xfalda(puntomaxverticefalda), gp_xfalda(puntomaxverticefalda + 1)) + Math.Abs(gp_xfalda(puntomaxverticefalda + 1) - gp_xfalda(puntomaxverticefalda)) / 2
-            If gp_yfalda(puntomaxverticefalda) > gp_yfalda(puntomaxverticefalda + 1) Then
-                yminfalda = gp_yfalda(puntomaxverticefalda) - Math.Abs(xminfalda - gp_xfalda(puntomaxverticefalda)) * (gp_yfalda(puntomaxverticefalda) - gp_yfalda(puntomaxverticefalda + 1)) / Math.Abs(gp_xfalda(puntomaxverticefalda + 1) - gp_xfalda(puntomaxverticefalda))
-            ElseIf gp_yfalda(puntomaxverticefalda) < gp_yfalda(puntomaxverticefalda + 1) Then
-                yminfalda = gp_yfalda(puntomaxverticefalda + 1) - Math.Abs(gp_xfalda(puntomaxverticefalda + 1) - xminfalda) * (gp_yfalda(puntomaxverticefalda + 1) - gp_yfalda(puntomaxverticefalda)) / Math.Abs(gp_xfalda(puntomaxverticefalda + 1) - gp_xfalda(puntomaxverticefalda))
+        If Math.Abs(gp_xfalda(puntosucc1) - gp_xfalda(puntomaxverticefalda)) > 2 Then
+            xminfalda = Math.Min(gp_xfalda(puntomaxverticefalda), gp_xfalda(puntosucc1)) + Math.Abs(gp_xfalda(puntosucc1) - gp_xfalda(puntomaxverticefalda)) / 2
+            If gp_yfalda(puntomaxverticefalda) > gp_yfalda(puntosucc1) Then
+                yminfalda = gp_yfalda(puntomaxverticefalda) - Math.Abs(xminfalda - gp_xfalda(puntomaxverticefalda)) * (gp_yfalda(puntomaxverticefalda) - gp_yfalda(puntosucc1)) / Math.Abs(gp_xfalda(puntosucc1) - gp_xfalda(puntomaxverticefalda))
+            ElseIf gp_yfalda(puntomaxverticefalda) < gp_yfalda(puntosucc1) Then
+                yminfalda = gp_yfalda(puntosucc1) - Math.Abs(gp_xfalda(puntosucc1) - xminfalda) * (gp_yfalda(puntosucc1) - gp_yfalda(puntomaxverticefalda)) / Math.Abs(gp_xfalda(puntosucc1) - gp_xfalda(puntomaxverticefalda))
             Else : yminfalda = gp_yfalda(puntomaxverticefalda)
             End If
         Else
-            xminfalda = gp_xfalda(puntomaxverticefalda + 1) + Math.Abs(gp_xfalda(puntomaxverticefalda + 2) - gp_xfalda(puntomaxverticefalda + 1)) / 2
-            If gp_yfalda(puntomaxverticefalda + 1) > gp_yfalda(puntomaxverticefalda + 2) Then
-                yminfalda = gp_yfalda(puntomaxverticefalda + 1) - Math.Abs(xminfalda - gp_xfalda(puntomaxverticefalda + 1)) * (gp_yfalda(puntomaxverticefalda + 1) - gp_yfalda(puntomaxverticefalda + 2)) / Math.Abs(gp_xfalda(puntomaxverticefalda + 2) - gp_xfalda(puntomaxverticefalda + 1))
-            ElseIf gp_yfalda(puntomaxverticefalda + 1) < gp_yfalda(puntomaxverticefalda + 2) Then
-                yminfalda = gp_yfalda(puntomaxverticefalda + 2) - Math.Abs(gp_xfalda(puntomaxverticefalda + 2) - xminfalda) * (gp_yfalda(puntomaxverticefalda + 2) - gp_yfalda(puntomaxverticefalda + 1)) / Math.Abs(gp_xfalda(puntomaxverticefalda + 2) - gp_xfalda(puntomaxverticefalda + 1))
-            Else : yminfalda = gp_yfalda(puntomaxverticefalda + 1)
+            xminfalda = Math.Min(gp_xfalda(puntosucc1), gp_xfalda(puntosucc2)) + Math.Abs(gp_xfalda(puntosucc2) - gp_xfalda(puntosucc1)) / 2
+            If gp_yfalda(puntosucc1) > gp_yfalda(puntosucc2) Then
+                yminfalda = gp_yfalda(puntosucc1) - Math.Abs(xminfalda - gp_xfalda(puntosucc1)) * (gp_yfalda(puntosucc1) - gp_yfalda(puntosucc2)) / Math.Abs(gp_xfalda(puntosucc2) - gp_xfalda(puntosucc1))
+            ElseIf gp_yfalda(puntosucc1) < gp_yfalda(puntosucc2) Then
+                yminfalda = gp_yfalda(puntosucc2) - Math.Abs(gp_xfalda(puntosucc2) - xminfalda) * (gp_yfalda(puntosucc2) - gp_yfalda(puntosucc1)) / Math.Abs(gp_xfalda(puntosucc2) - gp_xfalda(puntosucc1))
+            Else : yminfalda = gp_yfalda(puntosucc1)
             End If
         End If
         ' Example: a y extent of 14 gives 0.2, capped to 0.17, then halved to 0.085 when the
