@@ -121,7 +121,7 @@ Partial Public Module ModuloDisegni
                 n = n + 1
                 If n > 8 Then n = 8
                 If gp_qinizi(ind) > 0 Then
-                    pcarr = New G2dPunto(p1.x, p1.y + 1.4 + n * 0.2) 'punto di inizio freccia
+                    pcarr = New G2dPunto(p1.x, p1.y + 0.7 * dimfreccia + n * 0.2) 'punto di inizio freccia
                     ' The start arrow is shorter than the end arrow here, so the lengths follow
                     ' the growth from gp_qinizi to gp_qfinal.
                     vdir = New G2dVettore(0, -0.7 * dimfreccia - n * 0.2)
@@ -334,7 +334,7 @@ Partial Public Module ModuloDisegni
                         pend = New G2dPunto(p2.x, p2.y) 'punto di inizio freccia
                         vend = New G2dVettore(1.15 * dimfreccia - n * 0.2, 0)
                     End If
-                    If Abs(pend.x - pcarr.x) > 1 Or Abs(pend.y - pcarr.y) > 1 Then
+                    If Abs(pend.y - pcarr.y) > 1 Then
                         If Abs(p2.x - p1.x) > 0 Then
                             pcim = p1.x + (p2.x - p1.x) / 2 'calcolo del punto passante per l'asta della freccia centrale
                             If gp_insery(ind) = 1 Or gp_inserx(ind) = 1 Then
@@ -354,7 +354,7 @@ Partial Public Module ModuloDisegni
                         End If
                         ' With ply at the vertical midpoint, dimfreccia 2 and n 1 this gives 0.1 +
                         ' 2.1 = 2.2, between the start arrow at 2.3 and the end arrow at 2.1.
-                        Dim ddf As Double = 0.2 * (ply - pcarr.y) / (pend.y - pcarr.y) + (2.3 - n * 0.2)
+                        Dim ddf As Double = 0.2 * (ply - pcarr.y) / (pend.y - pcarr.y) + (1.15 * dimfreccia - n * 0.2)
                         If gp_qinizi(ind) > 0 And gp_qfinal(ind) > 0 Then
                             pared = New G2dPunto(pcim + ddf, ply)
                             vared = New G2dVettore(-ddf, 0)
@@ -541,8 +541,10 @@ Partial Public Module ModuloDisegni
                 dis.AggiungiVettore(pcarr, vdir, False, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
                 If gp_tipcar(ind) = 1 Then
                     dis.AggiungiVettore(pend, vend, False, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
-                    dis.AggiungiVettore(pared, vared, False, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
-                    ' Order matters here: all three arrows are added from pcarr and pend first,
+                    If Abs(pend.x - pcarr.x) > 1 Or Abs(pend.y - pcarr.y) > 1 Then
+                        dis.AggiungiVettore(pared, vared, False, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
+                    End If
+                    ' Order matters here: the arrows are added from pcarr and pend first,
                     ' then Sottrai is applied to both, and the joining segment uses the results.
                     ' The negative branch below calls no Sottrai and joins pcarr and pend as they
                     ' are.
@@ -555,7 +557,9 @@ Partial Public Module ModuloDisegni
                 dis.AggiungiVettore(pcarr, vdir, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
                 If gp_tipcar(ind) = 1 Then
                     dis.AggiungiVettore(pend, vend, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
-                    dis.AggiungiVettore(pared, vared, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
+                    If Abs(pend.x - pcarr.x) > 1 Or Abs(pend.y - pcarr.y) > 1 Then
+                        dis.AggiungiVettore(pared, vared, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
+                    End If
                     dis.AggiungiSegmento(pcarr, pend, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
                 End If
             End If
@@ -589,10 +593,10 @@ Partial Public Module ModuloDisegni
                         If lsp.Punto(i).y = lsp.Punto(i + 1).y Then
                             inclim = (PI / 2)
                         Else
-                            ' The angle uses absolute rise and run, so slopes falling either way
-                            ' give the same value. Flat ground gives PI/2, which turns the
-                            ' horizontal arrow vertical. A 1:1 slope gives PI/2 - PI/4 = PI/4.
-                            inclim = (PI / 2) - Atan(Abs(lsp.Punto(i).y - lsp.Punto(i + 1).y) / Abs(lsp.Punto(i).x - lsp.Punto(i + 1).x))
+                            ' The angle uses the signed slope, so rising and falling slopes turn
+                            ' the arrow opposite ways. Flat ground gives PI/2, which turns the
+                            ' horizontal arrow vertical. A 1:1 slope falling to the right gives PI/2 - PI/4 = PI/4.
+                            inclim = (PI / 2) + Atan((lsp.Punto(i + 1).y - lsp.Punto(i).y) / (lsp.Punto(i + 1).x - lsp.Punto(i).x))
                         End If
                     End If
                 Next
@@ -600,13 +604,13 @@ Partial Public Module ModuloDisegni
                 inclim = 0
                 For i = 0 To lsp.Numero - 2 'controllo se il carico normale è ripetuto con un altro carico
                     ' For a concentrated load the segment only has to span p1, and the last one
-                    ' that does sets inclim. A vertical segment exactly at p1.x gives Abs(dy) / 0
-                    ' = +Infinity, and Atan of that is PI/2, so inclim is 0 there as well.
+                    ' that does sets inclim. A vertical segment exactly at p1.x gives dy / 0
+                    ' = +/-Infinity, so inclim is PI or 0 there, a horizontal arrow as well.
                     If lsp.Punto(i).x <= p1.x And lsp.Punto(i + 1).x >= p1.x Then
                         If lsp.Punto(i).y = lsp.Punto(i + 1).y Then
                             inclim = (PI / 2)
                         Else
-                            inclim = (PI / 2) - Atan(Abs(lsp.Punto(i).y - lsp.Punto(i + 1).y) / Abs(lsp.Punto(i).x - lsp.Punto(i + 1).x))
+                            inclim = (PI / 2) + Atan((lsp.Punto(i + 1).y - lsp.Punto(i).y) / (lsp.Punto(i + 1).x - lsp.Punto(i).x))
                         End If
                     ElseIf lsp.Punto(i).x = lsp.Punto(i + 1).x And Abs(lsp.Punto(i).x - p1.x) <= 0.15 Then
                         inclim = 0
@@ -776,7 +780,9 @@ Partial Public Module ModuloDisegni
                 dis.AggiungiVettore(pcarr, vdir, False, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
                 If gp_tipcar(ind) = 1 Then
                     dis.AggiungiVettore(pend, vend, False, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
-                    dis.AggiungiVettore(pared, vared, False, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
+                    If Abs(pend.x - pcarr.x) > 1 Or Abs(pend.y - pcarr.y) > 1 Then
+                        dis.AggiungiVettore(pared, vared, False, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
+                    End If
                     pcarr.Sottrai(vdir)
                     pend.Sottrai(vend)
                     dis.AggiungiSegmento(pcarr, pend, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
@@ -786,7 +792,9 @@ Partial Public Module ModuloDisegni
                 dis.AggiungiVettore(pcarr, vdir, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
                 If gp_tipcar(ind) = 1 Then
                     dis.AggiungiVettore(pend, vend, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
-                    dis.AggiungiVettore(pared, vared, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
+                    If Abs(pend.x - pcarr.x) > 1 Or Abs(pend.y - pcarr.y) > 1 Then
+                        dis.AggiungiVettore(pared, vared, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
+                    End If
                     dis.AggiungiSegmento(pcarr, pend, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
                 End If
             End If
@@ -798,7 +806,11 @@ Partial Public Module ModuloDisegni
             dis.AggiungiVettore(pcarr, vdir, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
             If gp_tipcar(ind) = 1 Then
                 dis.AggiungiVettore(pend, vend, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
-                dis.AggiungiVettore(pared, vared, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
+                If (gp_qinizi(ind) > 0 And gp_qfinal(ind) > 0 Or gp_qinizi(ind) < 0 And gp_qfinal(ind) < 0) AndAlso _
+                   ((gp_dircar(ind) = DirezCarico.verticale And Abs(pend.x - pcarr.x) > 1) Or _
+                    (gp_dircar(ind) = DirezCarico.orizzontale And Abs(pend.y - pcarr.y) > 1)) Then
+                    dis.AggiungiVettore(pared, vared, True, "", align, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
+                End If
                 dis.AggiungiSegmento(pcarr, pend, String.Format("|tipo={0}|indice={1}|", "carico", ind), gp_colcar(ind))
             End If
         End If
