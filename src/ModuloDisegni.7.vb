@@ -237,7 +237,7 @@ Partial Public Module ModuloDisegni
                         Call dis.AggiungiVettore(puntp, New G2dVettore(ys / 2, 0), True, "Es", allonfd, "", Drawing.Color.Black)
 
                         puntw2 = New G2dPunto(punt0.x - ys / 8, punt0.y + (puntsx.y - punt0.y) / 2)
-                        Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xd", allonfd, "", Drawing.Color.Black)
+                        Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xs", allonfd, "", Drawing.Color.Black)
                     End If
                 End If
             Else
@@ -265,7 +265,7 @@ Partial Public Module ModuloDisegni
                         Call dis.AggiungiVettore(puntp, New G2dVettore(ys / 2, 0), True, "Es", allonfd, "", Drawing.Color.Black)
 
                         puntw2 = New G2dPunto(punt0.x - ys / 8, punt0.y + (punt1.y - punt0.y) / 2)
-                        Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xd", allonfd, "", Drawing.Color.Black)
+                        Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xs", allonfd, "", Drawing.Color.Black)
                     End If
                 End If
 
@@ -378,7 +378,7 @@ Partial Public Module ModuloDisegni
 
                                 puntw2 = New G2dPunto(punt0.x - ys / 8, punt0.y + (puntsx.y - punt0.y) / 2)
 
-                                Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xd", allonfd, "", Drawing.Color.Black)
+                                Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xs", allonfd, "", Drawing.Color.Black)
 
                             End If
 
@@ -447,7 +447,7 @@ Partial Public Module ModuloDisegni
                                 Call dis.AggiungiVettore(puntp, New G2dVettore(ys / 2, 0), True, "Es", allonfd, "", Drawing.Color.Black)
 
                                 puntw2 = New G2dPunto(punt0.x - ys / 8, punt0.y + (puntsx.y - punt0.y) / 2)
-                                Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xd", allonfd, "", Drawing.Color.Black)
+                                Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xs", allonfd, "", Drawing.Color.Black)
 
                             End If
 
@@ -481,7 +481,7 @@ Partial Public Module ModuloDisegni
                                 Call dis.AggiungiVettore(puntp, New G2dVettore(ys / 2, 0), True, "Es", allonfd, "", Drawing.Color.Black)
 
                                 puntw2 = New G2dPunto(punt0.x - ys / 8, punt0.y + (puntsx.y - punt0.y) / 2)
-                                Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xd", allonfd, "", Drawing.Color.Black)
+                                Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xs", allonfd, "", Drawing.Color.Black)
 
                             End If
 
@@ -521,7 +521,7 @@ Partial Public Module ModuloDisegni
                         Call dis.AggiungiVettore(puntp, New G2dVettore(ys / 2, 0), True, "Es", allonfd, "", Drawing.Color.Black)
 
                         puntw2 = New G2dPunto(punt0.x - ys / 8, punt0.y + ys / 4)
-                        Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xd", allonfd, "", Drawing.Color.Black)
+                        Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xs", allonfd, "", Drawing.Color.Black)
                         'pressione acqua esterna
                         puntp = New G2dPunto(puntd0.x + ys / 2, puntd0.y + (punt1.y - puntd0.y) / 3)
                         Call dis.AggiungiVettore(puntp, New G2dVettore(-ys / 2, 0), True, "Ed", allonfd, "", Drawing.Color.Black)
@@ -557,7 +557,7 @@ Partial Public Module ModuloDisegni
                         Call dis.AggiungiVettore(puntp, New G2dVettore(ys / 2, 0), True, "Es", allonfd, "", Drawing.Color.Black)
 
                         puntw2 = New G2dPunto(punt0.x - ys / 8, punt0.y + (punt1.y - punt0.y) / 2)
-                        Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xd", allonfd, "", Drawing.Color.Black)
+                        Call dis.AggiungiVettore(puntw2, New G2dVettore(0, -ys / 2), True, "Xs", allonfd, "", Drawing.Color.Black)
                         'pressione acqua esterna
 
                         puntp = New G2dPunto(puntd0.x + ys / 2, puntd0.y)
