@@ -26,6 +26,7 @@ Public Class Muri
     Dim bk_muratt(10) As Double          ' attrito
     Dim bk_murinc(10) As Double          ' inclinazione
     Dim bk_murcol(10) As Color           ' colore
+    Dim bk_punmur As Array               ' tipo muro dei punti
 
     Public Sub New()
         InitializeComponent()
@@ -131,6 +132,9 @@ Public Class Muri
             bk_murinc(i) = gp_murinc(i)
             bk_murcol(i) = gp_murcol(i)
         Next
+        If gp_punmur IsNot Nothing Then
+            bk_punmur = CType(gp_punmur.Clone(), Array)
+        End If
     End Sub
     ' ripristina backup 
     Private Sub backup_ripristina()
@@ -152,6 +156,9 @@ Public Class Muri
             gp_murinc(i) = bk_murinc(i)
             gp_murcol(i) = bk_murcol(i)
         Next
+        If bk_punmur IsNot Nothing AndAlso gp_punmur IsNot Nothing Then
+            Array.Copy(bk_punmur, gp_punmur, Math.Min(bk_punmur.Length, gp_punmur.Length))
+        End If
     End Sub
     ' aggiorna controlli
     Public Sub AggiornaControlli(ByVal ind As Integer)
