@@ -137,6 +137,7 @@ Public Class Normativa
                     ' picked; gp_norma keeps the current choice.
                     Close()
                 End If
+                It.Dispose()
             Case Norma.ec7
                 Dim Europa As New NormeEuropee
                 Europa.StartPosition = FormStartPosition.Manual
@@ -149,6 +150,7 @@ Public Class Normativa
                 If Europa.DialogResult = Windows.Forms.DialogResult.OK Then
                     Close()
                 End If
+                Europa.Dispose()
             Case Norma.ntc08
                 Dim Europa As New NormeNTC2008
                 Europa.StartPosition = FormStartPosition.Manual
@@ -161,6 +163,7 @@ Public Class Normativa
                 If Europa.DialogResult = Windows.Forms.DialogResult.OK Then
                     Close()
                 End If
+                Europa.Dispose()
         End Select
 
     End Sub
