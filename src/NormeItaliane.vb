@@ -262,6 +262,9 @@ Public Class NormeItaliane
       backup_ripristina()
       Me.Close()
    End Sub
+   Private Sub NormeItaliane_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+      If Me.DialogResult <> Windows.Forms.DialogResult.OK Then backup_ripristina()
+   End Sub
    Public Sub New()
       InitializeComponent()
       ' Runs after InitializeComponent because it scales fonts on controls that must already
