@@ -940,6 +940,7 @@ Public Class NormeNTC2008
                 Module1.ntc_fo = Math.Round(mioform.SpeSLUDati.F0, 4)
             End If
         End If
+        mioform.Dispose()
         b_eventoff = True
         AggiornaControlli()
         b_eventoff = False
