@@ -627,6 +627,7 @@ Partial Public Class NormeNTC2018
                 ntc18_fo = Math.Round(frmCalc.SpeSLUDati.F0, 4)
             End If
         End If
+        frmCalc.Dispose()
 
         ' The controls are refreshed in every case, cancel included, so they always show the
         ' stored values.
