@@ -176,6 +176,7 @@ Partial Public Class Principale
                     gp_snap = False
                 End If
             Next
+            If gp_snap Then Exit For
         Next
 
         If (f_funatt = NumeroFunzione.Nessuna) Then
@@ -421,6 +422,7 @@ Partial Public Class Principale
         Prs.StartPosition = FormStartPosition.Manual
         Prs.Location = New Point(CInt(l_puntmous.x), CInt(l_puntmous.y))
         Prs.ShowDialog(Me)
+        Prs.Dispose()
 
     End Sub
 
@@ -438,6 +440,7 @@ Partial Public Class Principale
         If (Prs.DialogResult = Windows.Forms.DialogResult.Yes) Then
             CadDisegnaTutto(False)
         End If
+        Prs.Dispose()
     End Sub
 
     Private Sub CancellaTiranteToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CancellaTiranteToolStripMenuItem.Click
@@ -471,6 +474,7 @@ Partial Public Class Principale
                                 vbCr + vbLf + "Verrà considerata in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If
+        Prs.Dispose()
     End Sub
 
     ''' <summary>
@@ -506,6 +510,7 @@ Partial Public Class Principale
                                 vbCr + vbLf + "Verrà considerato in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If
+        Prs.Dispose()
     End Sub
 
     ''' <summary>
@@ -534,6 +539,7 @@ Partial Public Class Principale
         If (Prs.DialogResult = Windows.Forms.DialogResult.Yes) Then
             CadDisegnaTutto(False)
         End If
+        Prs.Dispose()
     End Sub
 
     Private Sub CancellaCaricoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CancellaCaricoToolStripMenuItem.Click
@@ -602,6 +608,7 @@ Partial Public Class Principale
                                 vbCr + vbLf + "Verrà considerata in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         End If
+        Prs.Dispose()
     End Sub
 
 
