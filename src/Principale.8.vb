@@ -515,9 +515,9 @@ Partial Public Class Principale
         SaveFileDialog1.DefaultExt = "jpg"
         SaveFileDialog1.FileName = "*.jpg"
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim bmp As System.Drawing.Bitmap
-            bmp = m_minicad.CadImmagineBitmap(1200)
-            bmp.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Using bmp As System.Drawing.Bitmap = m_minicad.CadImmagineBitmap(1200)
+                bmp.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            End Using
         End If
     End Sub
     ''' <summary>
