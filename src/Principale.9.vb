@@ -554,6 +554,7 @@ Partial Public Class Principale
                 Annulla.Enabled = False
             End If
         Catch ex As Exception
+            MessageBox.Show("Impossibile ripristinare lo stato precedente." + Chr(13) + Chr(10) + ex.Message, g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
 
