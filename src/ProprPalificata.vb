@@ -170,4 +170,10 @@ Public Class ProprPalificata
         backup_ripristina()
         Me.Close()
     End Sub
+
+    Private Sub ProprPalificata_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+            backup_ripristina()
+        End If
+    End Sub
 End Class
