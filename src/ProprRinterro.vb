@@ -117,11 +117,11 @@ Public Class ProprRinterro
         Dim xmin, xmax, ymin, ymax As Double
         Err_Prov.SetError(num_xrin, "")
 
-        CalcolaLimiti(xmax, ymax, xmin, ymin)
+        CalcolaLimiti(xmin, ymin, xmax, ymax)
 
         ' In this branch the edit is accepted and stored in centimetres, e.g. 3.2 m becomes 320.
         ' Otherwise only the error is shown and ConsentiModifica is left untouched.
-        If e.ValoreNuovo < xmin * 100 Or e.ValoreNuovo > xmax * 100 Then
+        If Not (e.ValoreNuovo < xmin * 100 Or e.ValoreNuovo > xmax * 100) Then
             e.ConsentiModifica = True
             gp_xrin(gp_rinind) = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.cm)
             ' With only the abscissa editable, the ordinate is derived from it and kept read-only,
@@ -140,9 +140,9 @@ Public Class ProprRinterro
         Dim xmin, xmax, ymin, ymax As Double
         Err_Prov.SetError(num_yrin, "")
 
-        CalcolaLimiti(xmax, ymax, xmin, ymin)
+        CalcolaLimiti(xmin, ymin, xmax, ymax)
 
-        If e.ValoreNuovo < ymin * 100 Or e.ValoreNuovo > ymax * 100 Then
+        If Not (e.ValoreNuovo < ymin * 100 Or e.ValoreNuovo > ymax * 100) Then
             e.ConsentiModifica = True
             gp_yrin(gp_rinind) = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.cm)
             ' Mirror of the abscissa case: the abscissa is derived from the new ordinate.
