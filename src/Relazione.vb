@@ -195,23 +195,26 @@ Public Class Relazione
         ' The old error is cleared first so that only the result of this edit is shown. If parsing
         ' fails, gp_relhca keeps its previous value.
         Err.SetError(txt_hcarattere, "")
+        Dim hca As Integer
         Try
-            gp_relhca = Integer.Parse(txt_hcarattere.Text)
+            hca = Integer.Parse(txt_hcarattere.Text)
         Catch ex As Exception
             Err.SetError(txt_hcarattere, "Testo non adatto perchè: " & ex.Message)
+            Exit Sub
         End Try
 
         '-----------------------------------------------------------------------
         'successivo controllo sul valore dell'altezza carattere
         '-----------------------------------------------------------------------
-        If gp_relhca <= 0 Then
+        If hca <= 0 Then
             Err.SetError(txt_hcarattere, "Non sono ammessi valori minori o uguali a zero!")
             Exit Sub
         End If
-        If gp_relhca >= 50 Then
+        If hca >= 50 Then
             Err.SetError(txt_hcarattere, "Valore troppo grande!")
             Exit Sub
         End If
+        gp_relhca = hca
 
     End Sub
     Private Sub txt_hcarattere_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_hcarattere.Leave
