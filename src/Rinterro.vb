@@ -109,8 +109,8 @@ Public Class Rinterro
             For i = 0 To gp_rinnum - 1
                 .Items.Add(CStr(i + 1) & " - " & bk_rinnom(i))
             Next
-            ' Falls back to the first type when the stored index is beyond the current count.
-            If gp_rinind <= gp_rinnum Then
+            ' Falls back to the first type when the stored index is not one of the current types.
+            If gp_rinind >= 0 AndAlso gp_rinind < gp_rinnum Then
                 .SelectedIndex = gp_rinind
             Else
                 .SelectedIndex = 0
