@@ -43,6 +43,7 @@ Public Class ScaviRinterri
         'avvio gestione modifica
         Dim f_rinterro As New Rinterro
         Dim dr_res = f_rinterro.ShowDialog(Me)
+        f_rinterro.Dispose()
         ' Only a Yes result reloads the list; any other result leaves it as it is.
         If dr_res = Windows.Forms.DialogResult.Yes Then
             b_NeedUpdate = True
@@ -58,6 +59,7 @@ Public Class ScaviRinterri
         Dim elemento As ScaRinLista
         Dim img As Image
         Dim t_indice As Int32 = e.Index
+        If t_indice < 0 Then Exit Sub
         gr = e.Graphics
         Dim rf As RectangleF
         Dim rc As Rectangle = e.Bounds
