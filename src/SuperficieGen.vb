@@ -150,6 +150,7 @@ Public Class SuperficieGen
     Private Sub txt_numsup_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_numsup.TextChanged
 
         Dim msg As Exception
+        Dim n As Integer = gp_nsuper
 
         Err.SetError(Me.txt_numsup, "")
 
@@ -157,7 +158,7 @@ Public Class SuperficieGen
 
             ' On a parse failure gp_nsuper keeps its previous value, and Leave then puts that
             ' value back in the box.
-            gp_nsuper = Integer.Parse(Me.txt_numsup.Text)
+            n = Integer.Parse(Me.txt_numsup.Text)
 
         Catch msg
 
@@ -165,10 +166,11 @@ Public Class SuperficieGen
 
         End Try
 
-        If gp_nsuper < 0 Then
+        If n < 0 Then
             Err.SetError(Me.txt_numsup, "Non sono ammessi valori minori di zero!")
             Exit Sub
         End If
+        gp_nsuper = n
 
     End Sub
 
@@ -282,11 +284,11 @@ Public Class SuperficieGen
 
         Next
 
-        ' The two points before ipt are used only when ipt is between 2 and count - 2. Otherwise
-        ' the new point starts at 0,0.
+        ' The new point is halfway between its neighbours only when ipt is between 2 and
+        ' count - 2. Otherwise it starts at 0,0.
         If ipt > 1 And ipt < gp_numpunt(0) - 1 Then
-            gp_xspunto(ipt, 0) = 0.5 * gp_xspunto(ipt - 1, 0) + gp_xspunto(ipt - 2, 0)
-            gp_yspunto(ipt, 0) = 0.5 * gp_yspunto(ipt - 1, 0) + gp_yspunto(ipt - 2, 0)
+            gp_xspunto(ipt, 0) = 0.5 * (gp_xspunto(ipt - 1, 0) + gp_xspunto(ipt + 1, 0))
+            gp_yspunto(ipt, 0) = 0.5 * (gp_yspunto(ipt - 1, 0) + gp_yspunto(ipt + 1, 0))
         Else
             gp_xspunto(ipt, 0) = 0.0
             gp_yspunto(ipt, 0) = 0.0
@@ -355,7 +357,7 @@ Public Class SuperficieGen
         Dim iRigaSelez, iNumeroSelez As Integer
 
         'limitazione punti
-        If gp_numpunt(0) = 2 Then
+        If gp_numpunt(0) <= 2 Then
             MessageBox.Show("Raggiunto il numero minimo di punti", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -364,7 +366,7 @@ Public Class SuperficieGen
 
             ' The deletion always happens at iRigaSelez, because each one moves the following
             ' points up one slot.
-            For i = iRigaSelez To iNumeroSelez
+            For i = 1 To Math.Min(iNumeroSelez - iRigaSelez + 1, gp_numpunt(0) - 2)
                 EliminaPuntoSupGen(iRigaSelez)
             Next
 
