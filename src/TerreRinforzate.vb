@@ -37,6 +37,8 @@ Public Class TerreRinforzate
     Private bk_teqvc(10) As Double
     Private bk_teqdc(10) As DurataCarico
     Private bk_tercol(10) As System.Drawing.Color
+    'backup per assegnazione tipi ai punti del modello
+    Private bk_punter As Array
 
     Public Sub New()
         ' This call is required by the Windows Form Designer.
@@ -151,6 +153,7 @@ Public Class TerreRinforzate
     ''' </summary>
     Private Sub backup_crea()
         bk_ternum = gp_ternum
+        If gp_punter IsNot Nothing Then bk_punter = CType(gp_punter.Clone(), Array)
         For i As Integer = 0 To bk_ternum - 1
             bk_ternom(i) = gp_ternom(i)
             bk_tertip(i) = gp_tertip(i)
@@ -184,6 +187,7 @@ Public Class TerreRinforzate
     ''' </summary>
     Private Sub backup_ripristina()
         gp_ternum = bk_ternum
+        If bk_punter IsNot Nothing Then Array.Copy(bk_punter, gp_punter, bk_punter.Length)
         For i As Integer = 0 To gp_ternum - 1
             gp_ternom(i) = bk_ternom(i)
             gp_tertip(i) = bk_tertip(i)
