@@ -26,6 +26,8 @@ Public Class Tiranti
     Dim bk_tirspt(10) As Integer
     Dim bk_tirpl(10) As Double
     Dim bk_tirest(10) As Boolean
+    Dim bk_tirtes(10) As Double
+    Dim bk_puntir As Array
 
     Public Sub New()
 
@@ -186,7 +188,9 @@ Public Class Tiranti
             bk_tirpl(i) = gp_tirpl(i)
             bk_tir_sptpl(i) = gp_tir_sptpl(i)
             bk_tirest(i) = gp_tirest(i)
+            bk_tirtes(i) = gp_tirtes(i)
         Next
+        If gp_puntir IsNot Nothing Then bk_puntir = CType(gp_puntir.Clone(), Array)
     End Sub
 
     Private Sub backup_ripristina()
@@ -207,7 +211,9 @@ Public Class Tiranti
             gp_tirpl(i) = bk_tirpl(i)
             gp_tir_sptpl(i) = bk_tir_sptpl(i)
             gp_tirest(i) = bk_tirest(i)
+            gp_tirtes(i) = bk_tirtes(i)
         Next
+        If bk_puntir IsNot Nothing Then Array.Copy(bk_puntir, gp_puntir, bk_puntir.Length)
     End Sub
 
     Public Sub AggiornaControlli(ByVal ind As Integer)
