@@ -4186,7 +4186,7 @@ Partial Module ModuloCalcoli
         p1mrc = New G2dPunto(p0z.x + gp_rinalt(i) * Math.Tan(gp_rinimo(i) * fa), p0z.y + gp_rinalt(i))
         p1z = New G2dPunto(p0z.x + gp_rinbas(i) * Math.Cos(gp_riniba(i) * fa), p0z.y - gp_rinbas(i) * Math.Sin(gp_riniba(i) * fa))
         'lunghezza della parete a valle fino alla sommita'
-        lval = (p1mrc.y - (p1z.x - p1mrc.x) * Math.Tan(gp_riniso(i) * fa) - p1z.y) / (Math.Cos(gp_riniva(i) * fa) + Math.Sin(gp_riniva(i) * fa) * Math.Tan(gp_riniso(i) * fa))
+        lval = (p1mrc.y - (p1z.x - p1mrc.x) * Math.Tan(gp_riniso(i) * fa) - p1z.y) / (Math.Cos(gp_riniva(i) * fa) - Math.Sin(gp_riniva(i) * fa) * Math.Tan(gp_riniso(i) * fa))
         p0mrc = New G2dPunto(p1z.x - lval * Math.Sin(gp_riniva(i) * fa), p1z.y + lval * Math.Cos(gp_riniva(i) * fa))
         'incontro con il terreno
         paftina = IntersezioneConTerreno(p1mrc, p0mrc, p0r)

@@ -444,9 +444,9 @@ Partial Public Module ModuloDisegni
         p6 = New G2dPunto(p5.x - 2 * Math.Sqrt(gp_tirare(ind) / Math.PI) * Math.Sin(xo), p5.y - 2 * Math.Sqrt(gp_tirare(ind) / Math.PI) * Math.Cos(xo))
         p12 = New G2dPunto(p3.x - 2 * Math.Sqrt(gp_tirare(ind) / Math.PI) * Math.Sin(xo), p3.y - 2 * Math.Sqrt(gp_tirare(ind) / Math.PI) * Math.Cos(xo))
         p13 = New G2dPunto(p12.x - 2 * Math.Sqrt(gp_tirare(ind) / Math.PI) * Math.Sin(xo), p12.y - 2 * Math.Sqrt(gp_tirare(ind) / Math.PI) * Math.Cos(xo))
-        ' spess is half of tirdia minus the square root of the area. With tirdia = 0.15 and tirare
-        ' = 0.0004, spess = (0.15 − 0.02) / 2 = 0.065.
-        spess = (gp_tirdia(ind) - Math.Sqrt(gp_tirare(ind))) / 2
+        ' spess is half of tirdia minus the 2r tendon. With tirdia = 0.4 and tirare = 0.01*PI,
+        ' spess = (0.4 − 0.2) / 2 = 0.1.
+        spess = (gp_tirdia(ind) - 2 * Math.Sqrt(gp_tirare(ind) / Math.PI)) / 2
         ' The ring runs spess past the end of the bonded length, so its along-axis size is spess +
         ' tirsig.
         tira = spess + gp_tirsig(ind)
