@@ -205,8 +205,8 @@ Partial Public Module ModuleStrati
             gp_yistra(i, istr) = gp_yistra(i - 1, istr)
         Next
         If ipt > 1 And ipt < gp_punstr(istr) - 1 Then
-            gp_xistra(ipt, istr) = 0.5 * gp_xistra(ipt - 1, istr) + gp_xistra(ipt - 2, istr)
-            gp_yistra(ipt, istr) = 0.5 * gp_yistra(ipt - 1, istr) + gp_yistra(ipt - 2, istr)
+            gp_xistra(ipt, istr) = 0.5 * (gp_xistra(ipt - 1, istr) + gp_xistra(ipt + 1, istr))
+            gp_yistra(ipt, istr) = 0.5 * (gp_yistra(ipt - 1, istr) + gp_yistra(ipt + 1, istr))
         Else
             gp_xistra(ipt, istr) = 0
             gp_yistra(ipt, istr) = 0
@@ -265,8 +265,8 @@ Partial Public Module ModuleStrati
             gp_yfalda(i) = gp_yfalda(i - 1)
         Next
         If ipt > 1 And ipt < gp_npfalda - 1 Then
-            gp_xfalda(ipt) = 0.5 * gp_xfalda(ipt - 1) + gp_xfalda(ipt - 2)
-            gp_yfalda(ipt) = 0.5 * gp_yfalda(ipt - 1) + gp_yfalda(ipt - 2)
+            gp_xfalda(ipt) = 0.5 * (gp_xfalda(ipt - 1) + gp_xfalda(ipt + 1))
+            gp_yfalda(ipt) = 0.5 * (gp_yfalda(ipt - 1) + gp_yfalda(ipt + 1))
         Else
             gp_xfalda(ipt) = 0
             gp_yfalda(ipt) = 0
@@ -298,8 +298,8 @@ Partial Public Module ModuleStrati
             gp_segmey(i) = gp_segmey(i - 1)
         Next
         If ipt > 1 And ipt < gp_segnum - 1 Then
-            gp_segmex(ipt) = 0.5 * gp_segmex(ipt - 1) + gp_segmex(ipt - 2)
-            gp_segmey(ipt) = 0.5 * gp_segmey(ipt - 1) + gp_segmey(ipt - 2)
+            gp_segmex(ipt) = 0.5 * (gp_segmex(ipt - 1) + gp_segmex(ipt + 1))
+            gp_segmey(ipt) = 0.5 * (gp_segmey(ipt - 1) + gp_segmey(ipt + 1))
         Else
             gp_segmex(ipt) = 0
             gp_segmey(ipt) = 0
