@@ -279,17 +279,19 @@ Public Class SuperficieCircNuova
     'Variabile xpunti
     Private Sub txt_xpunti_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_xpunti.TextChanged
         Err.SetError(Me.txt_xpunti, "")
+        Dim n As Integer = Module1.gp_xnum
         Try
             ' On a parse failure gp_xnum keeps its previous value. Leave then rewrites the box
             ' from it.
-            Module1.gp_xnum = Integer.Parse(txt_xpunti.Text)
+            n = Integer.Parse(txt_xpunti.Text)
         Catch exc As Exception
             Err.SetError(Me.txt_xpunti, "Testo non adatto perchè: " & exc.Message)
         End Try
-        If Module1.gp_xnum < 0 Then
+        If n < 0 Then
             Err.SetError(Me.txt_xpunti, "Non sono ammessi valori minori di zero!")
             Exit Sub
         End If
+        Module1.gp_xnum = n
     End Sub
     Private Sub txt_xpunti_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_xpunti.Leave
         ' Resynchronises the text with the stored value and clears any pending error.
@@ -299,15 +301,17 @@ Public Class SuperficieCircNuova
     'Variabile ypunti
     Private Sub txt_ypunti_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_ypunti.TextChanged
         Err.SetError(Me.txt_ypunti, "")
+        Dim n As Integer = Module1.gp_ynum
         Try
-            Module1.gp_ynum = Integer.Parse(txt_ypunti.Text)
+            n = Integer.Parse(txt_ypunti.Text)
         Catch exc As Exception
             Err.SetError(Me.txt_ypunti, "Testo non adatto perchè: " & exc.Message)
         End Try
-        If Module1.gp_ynum < 0 Then
+        If n < 0 Then
             Err.SetError(Me.txt_ypunti, "Non sono ammessi valori minori di zero!")
             Exit Sub
         End If
+        Module1.gp_ynum = n
     End Sub
     Private Sub txt_ypunti_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_ypunti.Leave
         Me.txt_ypunti.Text = Module1.gp_ynum.ToString
