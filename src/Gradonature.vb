@@ -13,6 +13,7 @@ Public Class Gradonature
     Dim bk_grahgr(10) As Double, bk_graxgr(10) As Double, bk_grainc(10) As Double
     Dim bk_gracoe(10) As Double, bk_graatt(10) As Double, bk_grasat(10) As Double
     Dim bk_grapes(10) As Double, bk_gracol(10) As Color
+    Dim bk_pungra As Array
 
 #End Region 'variabili
 
@@ -83,6 +84,9 @@ Public Class Gradonature
             bk_grapes(i) = gp_grapes(i)
             bk_gracol(i) = gp_gracol(i)
         Next i
+        If gp_pungra IsNot Nothing Then
+            bk_pungra = CType(gp_pungra.Clone(), Array)
+        End If
 
     End Sub
 
@@ -102,6 +106,9 @@ Public Class Gradonature
             gp_grapes(i) = bk_grapes(i)
             gp_gracol(i) = bk_gracol(i)
         Next i
+        If bk_pungra IsNot Nothing AndAlso gp_pungra IsNot Nothing Then
+            Array.Copy(bk_pungra, gp_pungra, Math.Min(bk_pungra.Length, gp_pungra.Length))
+        End If
 
     End Sub
 

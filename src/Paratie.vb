@@ -20,6 +20,7 @@ Public Class Paratie
     Private bk_rsmomv(10) As Double
     Private bk_rstagu(10) As Integer
     Private bk_rstagv(10) As Double
+    Private bk_punpal As Array
 
     Public Sub New()
 
@@ -118,6 +119,9 @@ Public Class Paratie
             bk_rstagv(i) = gp_rstagv(i)
 
         Next i
+        If gp_punpal IsNot Nothing Then
+            bk_punpal = CType(gp_punpal.Clone(), Array)
+        End If
 
     End Sub
 
@@ -143,6 +147,9 @@ Public Class Paratie
             gp_rstagv(i) = bk_rstagv(i)
 
         Next i
+        If bk_punpal IsNot Nothing AndAlso gp_punpal IsNot Nothing Then
+            Array.Copy(bk_punpal, gp_punpal, Math.Min(bk_punpal.Length, gp_punpal.Length))
+        End If
 
     End Sub
 
