@@ -434,6 +434,12 @@ Public Class Gradonature
         mnc_grad.CadVistaOttimizza(7)
     End Sub
 
+    Private Sub Gradonature_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+            backup_ripristina()
+        End If
+    End Sub
+
 #End Region 'controlli interfaccia
 
 End Class

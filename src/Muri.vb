@@ -511,4 +511,10 @@ Public Class Muri
     Private Sub pan_colore_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pan_colore.Paint
 
     End Sub
+
+    Private Sub Muri_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+            backup_ripristina()
+        End If
+    End Sub
 End Class

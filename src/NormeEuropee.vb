@@ -633,4 +633,10 @@ Public Class NormeEuropee
             OmniaIS.WGui.ScalaFontDpi(Me, 96)
         End If
     End Sub
+
+    Private Sub NormeEuropee_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.OK Then
+            backup_ripristina()
+        End If
+    End Sub
 End Class

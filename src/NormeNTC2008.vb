@@ -964,4 +964,10 @@ Public Class NormeNTC2008
         Me.Close()
     End Sub
 
+    Private Sub NormeNTC2008_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.OK Then
+            backup_ripristina()
+        End If
+    End Sub
+
 End Class

@@ -677,4 +677,10 @@ Public Class Paratie
         Me.c_web_pan.Enabled = True
     End Sub
 
+    Private Sub Paratie_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+            backup_ripristina()
+        End If
+    End Sub
+
 End Class

@@ -231,4 +231,10 @@ Public Class ProprCarico
 
   End Sub
 
+  Private Sub ProprCarico_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+      backup_ripristina()
+    End If
+  End Sub
+
 End Class

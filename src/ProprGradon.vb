@@ -208,4 +208,10 @@ Public Class ProprGradon
 
     End Sub
 
+    Private Sub ProprGradon_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+            backup_ripristina()
+        End If
+    End Sub
+
 End Class

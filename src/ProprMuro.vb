@@ -188,4 +188,10 @@ Public Class ProprMuro
         End If
     End Sub
 
+    Private Sub ProprMuro_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+            backup_ripristina()
+        End If
+    End Sub
+
 End Class

@@ -177,4 +177,10 @@ Public Class ProprRinterro
             OmniaIS.WGui.ScalaFontDpi(Me, 96)
         End If
     End Sub
+
+    Private Sub ProprRinterro_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+            backup_ripristina()
+        End If
+    End Sub
 End Class

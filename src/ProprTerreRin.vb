@@ -140,4 +140,10 @@ Public Class ProprTerreRin
         ' Runs after InitializeComponent so the scaling reaches every control.
         If g_dp.ParGlo(0).ParBoolean(1) Then WGui.ScalaFontDpi(Me, 96)
     End Sub
+
+    Private Sub ProprTerreRin_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+            backup_ripristina()
+        End If
+    End Sub
 End Class

@@ -775,6 +775,12 @@ Public Class TerreRinforzate
         End Try
         c_web_pan.Enabled = True 'una volta caricata la pagina si riabilità il pannello
     End Sub
+
+    Private Sub TerreRinforzate_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+            backup_ripristina()
+        End If
+    End Sub
 #End Region
 
 End Class

@@ -754,4 +754,10 @@ Public Class Tiranti
 
     End Sub
 
+    Private Sub Tiranti_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> System.Windows.Forms.DialogResult.Yes Then
+            backup_ripristina()
+        End If
+    End Sub
+
 End Class
