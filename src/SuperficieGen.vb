@@ -422,8 +422,8 @@ Public Class SuperficieGen
 
                 ' The count is set before parsing, so a failure partway leaves nr points, with the
                 ' unparsed slots keeping their old values.
-                gp_numpunt(0) = nr
-                For i = 0 To nr - 1
+                gp_numpunt(0) = Math.Min(nr, 50)
+                For i = 0 To gp_numpunt(0) - 1
 
                     gp_xspunto(i, 0) = Double.Parse(v(i, 0)) / 100.0
                     gp_yspunto(i, 0) = Double.Parse(v(i, 1)) / 100.0
