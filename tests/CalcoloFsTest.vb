@@ -188,6 +188,34 @@ Public Class CalcoloFsTest
         Assert.Equal(MetodiStrisce.spencer, gp_metodo)
     End Sub
 
+    ''' <summary>
+    ''' Wet and dry areas of one slice (x 20 to 22) of a layer with its base at -2/-1.8 and its top at 0/1,
+    ''' and the water polygon yfalda in that slice.
+    ''' </summary>
+    Private Shared Function Aree(ByVal yfalda() As Double) As String
+        Dim xs() As Double = {20, 22, 22, 20}
+        Dim bagnata, asciutta As Double
+        gp_npolig(0) = 0
+        ComponiPoligonoStrato(0, 0, 4, xs, {-2, -1.8, 1, 0}, 4, xs, yfalda, 0, New Double(3) {}, New Double(3) {}, -1)
+        For ip As Integer = 0 To gp_npolig(0) - 1
+            Dim a As Double = 0
+            For k As Integer = 0 To gp_nverpol(0, ip) - 1
+                a += gp_xverpol(0, ip, k) * gp_yverpol(0, ip, k + 1) - gp_xverpol(0, ip, k + 1) * gp_yverpol(0, ip, k)
+            Next
+            If gp_bagnatpol(0, ip) Then bagnata += Math.Abs(a / 2) Else asciutta += Math.Abs(a / 2)
+        Next
+        Return String.Format(Globalization.CultureInfo.InvariantCulture, "{0:0.##}/{1:0.##}", bagnata, asciutta)
+    End Function
+
+    <Fact>
+    Public Sub J31_FaldaNelloStratoDivideLaParteBagnataDallAsciutta()
+        Programma.Avvia()
+        ' Water up to the layer's top on both sides, its lower line inside the layer.
+        Assert.Equal("2.8/2", Aree({-1, -0.8, 1, 0}))
+        ' Water up to the top on the left only, where it comes out on the slope.
+        Assert.Equal("4.1/0.7", Aree({-2, -1.8, 0.3, 0}))
+    End Sub
+
     <Fact>
     Public Sub J31_SismaEFaldaAbbassanoIlFattore()
         Dim fm As Principale = PendioConUnCerchio(sisma:=True)

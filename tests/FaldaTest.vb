@@ -96,6 +96,16 @@ Public Class FaldaTest
                                Programma.Clic(fa, "Conferma_Click")
                            End Sub)
         Assert.Equal("(0,5) (50,2) (50,0) (0,0)", Punti())
+
+        ' A cell that is no number stops the paste: the line holds only the rows read before it.
+        Dim letti As String = Nothing
+        Clipboard.SetText("0" & vbTab & "500" & vbCrLf & "x" & vbTab & "200" & vbCrLf & "5000" & vbTab & "0")
+        InserisciFalda(fm, Sub(fa)
+                               Programma.Clic(fa, "Attiva_Click")
+                               Programma.Clic(fa, "Incolla_Click")
+                               letti = Punti()
+                           End Sub)
+        Assert.Equal("(0,5)", letti)
     End Sub
 
 End Class

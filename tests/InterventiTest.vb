@@ -262,6 +262,22 @@ Public Class InterventiTest
         Assert.Equal(20.0 * 1000.0 / 9.80665, peso, 6)
     End Sub
 
+    <Fact>
+    Public Sub J22_J25_TipiAggiuntiEdEliminatiPortanoTuttiIDati()
+        Programma.Avvia()
+        ' A new anchor type copies the one before it, tendon stress too; a new pile wall its weight.
+        gp_tirtes(gp_tirnum - 1) = 123.0
+        AggiungiTipoTirante(gp_tirnum)
+        Assert.Equal(123.0, gp_tirtes(gp_tirnum - 1))
+        gp_palpes(gp_palnum - 1) = 17.0
+        AggiungiTipoPalificata(gp_palnum)
+        Assert.Equal(17.0, gp_palpes(gp_palnum - 1))
+        ' Deleting the first anchor type moves the next one's pull-out data up with the rest.
+        gp_tirpl(1) = 9.0
+        EliminaTipoTirante(0)
+        Assert.Equal(9.0, gp_tirpl(0))
+    End Sub
+
     ''' <summary>Gradone 1 pressed and dragged at once across Gradone 2: Gradone 1 is the row dragged.</summary>
     <Fact>
     Public Sub J24_SiTrascinaLaRigaPremuta()

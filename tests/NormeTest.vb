@@ -133,6 +133,20 @@ Public Class NormeTest
         Assert.True(annullata)
         Assert.Equal(zona0, gp_zonsis)
         Assert.Equal(norma0, gp_norma)
+        ' D.M. 1988 chosen, its sliding coefficient changed, its window closed by the close box: the
+        ' coefficient goes back, as with Annulla.
+        Dim coestg As Double = gp_coestg
+        Programma.Esegui(Sub() Programma.Clic(fm, "NormativaToolStripMenuItem_Click"),
+            Function(f, testo)
+                If TypeOf f Is Normativa Then
+                    CType(f, Normativa).rb_decrmin.Checked = True
+                    Poi(f, "Conferma_Click", "Annulla_Click")
+                    Return DialogResult.None
+                End If
+                If TypeOf f Is NormeItaliane Then CType(f, NormeItaliane).txt_coefstagl.Text = N(coestg + 0.1)
+                Return DialogResult.Cancel
+            End Function)
+        Assert.Equal(coestg, gp_coestg)
         Assert.Equal("Normativa selezionata: Nuove Norme Tecniche 2008", fm.sb_pan1.Text)
     End Sub
 

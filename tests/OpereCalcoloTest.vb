@@ -31,6 +31,30 @@ Public Class OpereCalcoloTest
         Assert.StartsWith("Posizione della terra rinforzata Terra rinforzata 1 valida.", Programma.Messaggi(1))
         Dim entrambi As Double() = Minimi(fm)
         Assert.True(entrambi(0) > tirante(0) AndAlso entrambi(1) > tirante(1))
+        ' A second block at (38; 4), partly outside the slope, is not valid: the first one's soil stays.
+        Programma.Esegui(Sub() Rilascia(fm, InsIntervento.terrarinf, 38.0, 4.0), Programma.Rispondi(DialogResult.OK))
+        Assert.Equal(2, gp_nter)
+        Dim due As Double() = Minimi(fm)
+        Assert.True(Math.Abs(due(0) - entrambi(0)) < 0.0001 AndAlso Math.Abs(due(1) - entrambi(1)) < 0.0001, String.Join(" ", due) & " / " & String.Join(" ", entrambi))
+    End Sub
+
+    <Fact>
+    Public Sub J31_SuperficieGenericaTagliaLaBaseDellaTerraRinforzata()
+        Dim fm As Principale = Programma.Avvia()
+        Programma.Esegui(Sub() Rilascia(fm, InsIntervento.terrarinf, 25.0, 6.0), Programma.Rispondi(DialogResult.OK))
+        gp_attint = True
+        ' (12; 16) (18; 9) (24; 5) (42; 6): the second segment crosses the block's base (y 6) at x 22.5,
+        ' where a slice begins.
+        Dim x() As Double = {12, 18, 24, 42}, y() As Double = {16, 9, 5, 6}
+        gp_nsuper = 1
+        gp_numpunt(0) = 4
+        For i As Integer = 0 To 3
+            gp_xspunto(i, 0) = x(i)
+            gp_yspunto(i, 0) = y(i)
+        Next
+        PuntiSuperficiGeneriche()
+        VerticiStrisceSupGen(0)
+        Assert.Contains(22.5, Enumerable.Range(0, gp_numpal).Select(Function(i) Math.Round(gp_xpalet(i), 6)))
     End Sub
 
     ''' <summary>Calcolo > Elabora; the minimum factors of Fellenius and Bishop.</summary>

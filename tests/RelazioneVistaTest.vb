@@ -91,6 +91,19 @@ Public Class RelazioneVistaTest
         fm.Show()
         Application.DoEvents()
         fm.m_minicad.CadVistaOttimizza()
+        ' Snap off, Misura distanza near the crest's ends (0; 15) and (20; 15), vertices of the first of
+        ' the demo's two layers only: the pointer catches them. It then leaves the vertices.
+        fm.sgnaps.Checked = False
+        Programma.Clic(fm, "sgnaps_Click")
+        Programma.Clic(fm, "MisuraDistanzaToolStripMenuItem_Click")
+        Programma.Esegui(Sub()
+                             CarichiTest.Muovi(fm, 0.3, 14.7)
+                             Clic(fm, 0.3, 14.7)
+                             CarichiTest.Muovi(fm, 19.7, 14.7)
+                             Clic(fm, 19.7, 14.7)
+                         End Sub, AddressOf RisultatiTest.Risposta)
+        Assert.Equal(String.Format("Valore Distanza misurata = {0:N2} cm", 2000.0), Assert.Single(Programma.Messaggi))
+        CarichiTest.Muovi(fm, 10, 3)
         ' Snap on the grid of step 0.5 m from the origin.
         fm.sgnaps.Checked = True
         Programma.Clic(fm, "sgnaps_Click")
