@@ -15,7 +15,7 @@ Public Class AvvioTest
 
     ''' <summary>
     ''' On screen the status bar is not hidden under the bottom toolbar, and the right toolbar stands upright.
-    ''' Issue 18: at 1600 x 1000, at start and after an analysis, every item of the three toolbars lies inside its
+    ''' At 1600 x 1000, at start and after an analysis, every item of the three toolbars lies inside its
     ''' strip and panel (none on the overflow), and the pointer readout, the grid boxes and the Raggi panels of a
     ''' centre are as wide as their text.
     ''' </summary>

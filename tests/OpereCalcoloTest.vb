@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 13, J31 with works: the demo slope, one circle from the crest's edge to the toe, an anchor and
+''' J31 with works: the demo slope, one circle from the crest's edge to the toe, an anchor and
 ''' a reinforced-earth block dropped on it as from the Interventi list, then Calcolo > Elabora.
 ''' </summary>
 Public Class OpereCalcoloTest

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 15, J41-J44: the report and the DXF export after an analysis, the display options and the drawing
+''' J41-J44: the report and the DXF export after an analysis, the display options and the drawing
 ''' tools of the main window (snap, grid, zoom, measure). Dialogs are answered as in RisultatiTest.
 ''' </summary>
 Public Class RelazioneVistaTest

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 15, J32-J40: the result views after an analysis run by the program's own Generali calcolo and
+''' J32-J40: the result views after an analysis run by the program's own Generali calcolo and
 ''' Elabora (a 4 x 4 grid of centres so that a test takes a few seconds), and their refusals before it.
 ''' </summary>
 Public Class RisultatiTest
@@ -385,7 +385,7 @@ Public Class RisultatiTest
     End Function
 
     <Fact>
-    Public Sub I19_ScalaColoriEConfrontoFsEtichetteSeparate()
+    Public Sub J33_J40_ScalaColoriEConfrontoFsEtichetteSeparate()
         Dim fm As Principale = Analizza(bishop:=True)
         Esegui(fm, "SuperficiFsToolStripMenuItem_Click")
         Esegui(fm, "OttimizzaToolStripMenuItem_Click")

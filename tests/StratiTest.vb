@@ -294,7 +294,7 @@ Public Class StratiTest
     End Sub
 
     <Fact>
-    Public Sub I19_ImportaDxfDiUnFileNonDxfDiceCheNonSiLegge()
+    Public Sub J11_ImportaDxfDiUnFileNonDxfDiceCheNonSiLegge()
         Dim fm As Principale = Programma.Avvia()
         Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "i19_non_dxf.dxf")
         IO.File.WriteAllText(file, "Non e' un disegno." & vbLf)

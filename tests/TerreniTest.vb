@@ -99,7 +99,7 @@ Public Class TerreniTest
     End Sub
 
     <Fact>
-    Public Sub I19_ValoreRifiutatoDalFormConIlSoloSegnoDelForm()
+    Public Sub J15_ValoreRifiutatoDalFormConIlSoloSegnoDelForm()
         Dim fm As Principale = Programma.Avvia()
         Dim testo As String = Nothing, mostrato As String = Nothing, segni As Integer
         Terreni(fm, Sub(pt)

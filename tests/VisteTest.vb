@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 15, J35/J43/J44 by hand: Raggi with a click on a centre, Esc and Enter during a tool, Opzioni
+''' J35/J43/J44 by hand: Raggi with a click on a centre, Esc and Enter during a tool, Opzioni
 ''' disegno (Conferma and Annulla) and File > Colore sfondo, after the analysis of RisultatiTest.Analizza.
 ''' </summary>
 Public Class VisteTest
@@ -95,7 +95,7 @@ Public Class VisteTest
     End Function
 
     <Fact>
-    Public Sub I19_ColoreMiniCadSubitoSulDisegno()
+    Public Sub J43_ColoreMiniCadSubitoSulDisegno()
         Dim fm As Principale = Programma.Avvia()
         Assert.Equal(fm.m_minicad.BackColor.ToArgb(), Dipinto(fm.m_minicad).GetPixel(30, 30).ToArgb())
         ' Strumenti > Colore MiniCad: the next paint shows the new background, no other redraw needed.
@@ -104,7 +104,7 @@ Public Class VisteTest
     End Sub
 
     <Fact>
-    Public Sub I19_MisuraDistanzaConUnSoloPuntoNumeroPuntiNonValido()
+    Public Sub J44_MisuraDistanzaConUnSoloPuntoNumeroPuntiNonValido()
         Dim fm As Principale = Programma.Avvia()
         Programma.Clic(fm, "MisuraDistanzaToolStripMenuItem_Click")
         ClicCad(fm, 20, 15)
