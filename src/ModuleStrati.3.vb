@@ -62,7 +62,7 @@ Partial Public Module ModuleStrati
         Dim yps(0 To 3) As Double
         Dim ypt(0 To 3) As Double
         Dim kt As Integer
-        Dim kkk As Integer = 0
+        Dim nverter As Integer = 0
         Dim isup2 As Integer
         Dim pcen As G2dPunto
         Dim pini As G2dPunto
@@ -460,15 +460,15 @@ Partial Public Module ModuleStrati
             End If
 
             'determinazione dei punti dei poligoni definiti dai paletti presenti sulle terre rinforzate
-            ' kkk is reset once per slice, so a block polygon found for an earlier block still
+            ' nverter is reset once per slice, so a block polygon found for an earlier block still
             ' reaches ComponiPoligonoStrato.
-            kkk = 0
+            nverter = 0
             For kt = 0 To gp_nter - 1
                 If ControllaTerraRinforzata(kt) And gp_attint Then
                     kd = PuntiPalettoTerra(kt, iniz, pi, pc)
                     k1 = PuntiPalettoTerra(kt, iniz + 1, fp, fo)
                     If kd > 0 And k1 > 0 And kd + k1 >= 3 Then
-                        kkk = kd + k1
+                        nverter = kd + k1
                         xpt(0) = gp_xpalet(iniz)
                         ypt(0) = pi
                         xpt(1) = gp_xpalet(iniz + 1)
@@ -513,7 +513,7 @@ Partial Public Module ModuleStrati
                             End If
                         End If
                     End If
-                ElseIf kkk = 0 Then
+                ElseIf nverter = 0 Then
                     pter = -1
                 End If
             Next kt
@@ -567,7 +567,7 @@ Partial Public Module ModuleStrati
                         End If
                     End If
 
-                    ComponiPoligonoStrato(iniz, j, x, xps, yps, use, xpf, ypf, kkk, xpt, ypt, pter)
+                    ComponiPoligonoStrato(iniz, j, x, xps, yps, use, xpf, ypf, nverter, xpt, ypt, pter)
                 End If
 
             Next j
