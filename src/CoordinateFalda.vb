@@ -363,7 +363,7 @@ Public Class CoordinateFalda
                     modello = AppAppunti.CSVIncolla
                     modello = c_coor_fal.GriTraduciValoriStringhe(modello)
                     ' ciclo di assegnazione valori
-                    gp_npfalda = Math.Min(nrig, 100)
+                    gp_npfalda = Math.Min(nrig, DIMPFA)
                     For i = 0 To gp_npfalda - 1
                         ' coordinata X (cm->m)
                         gp_xfalda(i) = UMis.ConvertiLunghezza(Double.Parse(modello(i, 0)), UMis.UnitaLunghezza.cm, UMis.UnitaLunghezza.[metro])

@@ -306,7 +306,7 @@ Public Class SuperficieGen
         Dim iRigaSelez, iNumeroSelez As Integer
 
         'limitazione punti
-        If gp_numpunt(0) = 50 Then
+        If gp_numpunt(0) = DIMPSEG Then
             MessageBox.Show("Raggiunto il numero massimo di punti", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -422,7 +422,7 @@ Public Class SuperficieGen
 
                 ' The count is set before parsing, so a failure partway leaves nr points, with the
                 ' unparsed slots keeping their old values.
-                gp_numpunt(0) = Math.Min(nr, 50)
+                gp_numpunt(0) = Math.Min(nr, DIMPSEG)
                 For i = 0 To gp_numpunt(0) - 1
 
                     gp_xspunto(i, 0) = Double.Parse(v(i, 0)) / 100.0
