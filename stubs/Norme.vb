@@ -1,5 +1,5 @@
 ' Replaces the framework's norm library (OmniaIS.NorNTC14gen08, OmniaIS.NorNTC17gen18, OmniaIS.SpeDatiSLU):
-' own code written from its callers (NormeNTC2008.vb, NormeNTC2018.3.vb, ModuloCalcoli.vb CalcolaCoeffSismico).
+' own code written from its callers (NormeNTC2008.vb, NormeNTC2018.Controlli.vb, ModuloCalcoli.vb CalcolaCoeffSismico).
 ' The two site-hazard dialogs (EstFrmDolmenNTC08ParSpeRet, EstFrmDolmenNTC18ParSpeRet) are a plain stand-in:
 ' the national hazard grid by coordinates is not available, so the user types ag [g] and F0 and the dialog
 ' hands them back as the callers read them.
