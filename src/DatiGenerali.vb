@@ -136,7 +136,6 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_impresa, "")
 
         If txt_impresa.Text.Length > 0 Then
-            Err_prov.SetError(txt_impresa, "")
             gp_nomimp = txt_impresa.Text
         Else
             Err_prov.SetError(txt_impresa, "Testo corto")
@@ -148,7 +147,6 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_committente, "")
 
         If txt_committente.Text.Length > 0 Then
-            Err_prov.SetError(txt_committente, "")
             gp_nomcom = txt_committente.Text
         Else
             Err_prov.SetError(txt_committente, "Testo corto")
@@ -159,7 +157,6 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_progetto, "")
 
         If txt_progetto.Text.Length > 0 Then
-            Err_prov.SetError(txt_progetto, "")
             gp_proget = txt_progetto.Text
         Else
             Err_prov.SetError(txt_progetto, "Testo corto")
@@ -170,7 +167,6 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_progettista, "")
 
         If txt_progettista.Text.Length > 0 Then
-            Err_prov.SetError(txt_progettista, "")
             gp_nompro = txt_progettista.Text
         Else
             Err_prov.SetError(txt_progettista, "Testo corto")
@@ -181,7 +177,6 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_direttore, "")
 
         If txt_direttore.Text.Length > 0 Then
-            Err_prov.SetError(txt_direttore, "")
             gp_dirett = txt_direttore.Text
         Else
             Err_prov.SetError(txt_direttore, "Testo corto")
@@ -192,7 +187,6 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_localita, "")
 
         If txt_localita.Text.Length > 0 Then
-            Err_prov.SetError(txt_localita, "")
             gp_luoges = txt_localita.Text
         Else
             Err_prov.SetError(txt_localita, "Testo corto")
@@ -203,7 +197,6 @@ Public Class DatiGenerali
         Err_prov.SetError(txt_posizione, "")
 
         If txt_posizione.Text.Length > 0 Then
-            Err_prov.SetError(txt_posizione, "")
             gp_posizi = txt_posizione.Text
         Else
             Err_prov.SetError(txt_posizione, "Testo corto")
