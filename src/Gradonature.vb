@@ -84,9 +84,7 @@ Public Class Gradonature
             bk_grapes(i) = gp_grapes(i)
             bk_gracol(i) = gp_gracol(i)
         Next i
-        If gp_pungra IsNot Nothing Then
-            bk_pungra = CType(gp_pungra.Clone(), Array)
-        End If
+        If gp_pungra IsNot Nothing Then bk_pungra = CType(gp_pungra.Clone(), Array)
 
     End Sub
 
@@ -106,9 +104,7 @@ Public Class Gradonature
             gp_grapes(i) = bk_grapes(i)
             gp_gracol(i) = bk_gracol(i)
         Next i
-        If bk_pungra IsNot Nothing AndAlso gp_pungra IsNot Nothing Then
-            Array.Copy(bk_pungra, gp_pungra, Math.Min(bk_pungra.Length, gp_pungra.Length))
-        End If
+        If bk_pungra IsNot Nothing Then Array.Copy(bk_pungra, gp_pungra, bk_pungra.Length)
 
     End Sub
 

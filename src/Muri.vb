@@ -132,9 +132,7 @@ Public Class Muri
             bk_murinc(i) = gp_murinc(i)
             bk_murcol(i) = gp_murcol(i)
         Next
-        If gp_punmur IsNot Nothing Then
-            bk_punmur = CType(gp_punmur.Clone(), Array)
-        End If
+        If gp_punmur IsNot Nothing Then bk_punmur = CType(gp_punmur.Clone(), Array)
     End Sub
     ' ripristina backup 
     Private Sub backup_ripristina()
@@ -156,9 +154,7 @@ Public Class Muri
             gp_murinc(i) = bk_murinc(i)
             gp_murcol(i) = bk_murcol(i)
         Next
-        If bk_punmur IsNot Nothing AndAlso gp_punmur IsNot Nothing Then
-            Array.Copy(bk_punmur, gp_punmur, Math.Min(bk_punmur.Length, gp_punmur.Length))
-        End If
+        If bk_punmur IsNot Nothing Then Array.Copy(bk_punmur, gp_punmur, bk_punmur.Length)
     End Sub
     ' aggiorna controlli
     Public Sub AggiornaControlli(ByVal ind As Integer)

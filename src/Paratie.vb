@@ -119,9 +119,7 @@ Public Class Paratie
             bk_rstagv(i) = gp_rstagv(i)
 
         Next i
-        If gp_punpal IsNot Nothing Then
-            bk_punpal = CType(gp_punpal.Clone(), Array)
-        End If
+        If gp_punpal IsNot Nothing Then bk_punpal = CType(gp_punpal.Clone(), Array)
 
     End Sub
 
@@ -147,9 +145,7 @@ Public Class Paratie
             gp_rstagv(i) = bk_rstagv(i)
 
         Next i
-        If bk_punpal IsNot Nothing AndAlso gp_punpal IsNot Nothing Then
-            Array.Copy(bk_punpal, gp_punpal, Math.Min(bk_punpal.Length, gp_punpal.Length))
-        End If
+        If bk_punpal IsNot Nothing Then Array.Copy(bk_punpal, gp_punpal, bk_punpal.Length)
 
     End Sub
 
