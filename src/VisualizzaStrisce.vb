@@ -188,14 +188,14 @@ Public Class VisualizzaStrisce
         ' Impostazione centro selezionato
         '--------------------------------
         If gp_suprot = SuperficiRottura.circolare Then    'rotazione circolare
-            If gp_censel > gp_ncentri Then gp_censel = 0  'per evitare che rimanga invariato
+            If gp_censel >= gp_ncentri Then gp_censel = 0  'per evitare che rimanga invariato
 
             ' This scans forward from the current centre to the first one that has surfaces,
-            ' taking at most gp_ncentri steps.
+            ' taking at most gp_ncentri steps and going on from the first centre after the last.
             If gp_numsup(gp_censel) = 0 Then
                 For i = 0 To gp_ncentri - 1
                     If gp_numsup(gp_censel) <> 0 Then Exit For
-                    gp_censel = gp_censel + 1
+                    gp_censel = (gp_censel + 1) Mod gp_ncentri
                 Next
             ElseIf gp_supsel(gp_censel) >= gp_numsup(gp_censel) Then
                 gp_supsel(gp_censel) = 0

@@ -282,6 +282,31 @@ Public Class RisultatiTest
     End Sub
 
     <Fact>
+    Public Sub J36_UnCentroSenzaSuperficiChiusoDallaFinestraRiapreSulPrimoCheNeHa()
+        ' Rows of centres 5 m apart: the circles of the top row (y 39 m, radii 20 to 21.5 m) stay above the
+        ' ground, so the last centres have no surfaces. Visualizza strisce is left on the last one by
+        ' the close box and opened again.
+        Dim fm As Principale = Programma.Avvia()
+        Azioni.Clear()
+        gp_xnum = 4
+        gp_ynum = 4
+        gp_ypasso = 5
+        gp_ragninc = 3
+        Esegui(fm, "GeneraliCalcoloToolStripMenuItem_Click")
+        Esegui(fm, "ElaboraToolStripMenuItem_Click")
+        Assert.Equal(0, gp_numsup(gp_ncentri - 1))
+        Azioni("VisualizzaStrisce") = Sub(f) CType(f, VisualizzaStrisce).ud_centri.Value = gp_ncentri
+        Esegui(fm, "VisualizzaToolStripMenuItem_Click")
+        Assert.Equal(gp_ncentri - 1, gp_censel)
+        Dim visto As Decimal = 0
+        Azioni("VisualizzaStrisce") = Sub(f) visto = CType(f, VisualizzaStrisce).ud_centri.Value
+        Esegui(fm, "VisualizzaToolStripMenuItem_Click")
+        Dim primo As Integer = Enumerable.Range(0, gp_ncentri).First(Function(i) gp_numsup(i) > 0)
+        Assert.Equal(primo, gp_censel)
+        Assert.Equal(primo + 1, visto)
+    End Sub
+
+    <Fact>
     Public Sub J33_J34_SuperficiColorateFiltroDelleDieciMinoriEMappaFs()
         Dim fm As Principale = Analizza()
         Esegui(fm, "SuperficiFsToolStripMenuItem_Click")
