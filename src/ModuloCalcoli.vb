@@ -2378,8 +2378,8 @@ Partial Module ModuloCalcoli
     End Function
 
     ''' <summary>
-    ''' Generic-surface counterpart of EliminaSuperficieCircolare. It repairs the Fellenius,
-    ''' simplified Janbu, complete Janbu and Sarma extremes and has no centre index to compare.
+    ''' Generic-surface counterpart of EliminaSuperficieCircolare. It repairs the extremes of every
+    ''' method and has no centre index to compare.
     ''' </summary>
     Public Function EliminaSuperficieGenerica(ByVal isup As Integer, tmet As MetodiStrisce) As Boolean
         Dim Eps1, Eps2 As Integer
@@ -2469,7 +2469,26 @@ Partial Module ModuloCalcoli
                 If gp_sarma AndAlso gp_sarma_on Then
                     gp_fssarm_sgen(ind_s) = gp_fssarm_sgen(ind_s + 1)
                 End If
+                If gp_morpri AndAlso gp_morpri_on Then
+                    gp_fsmpri_sgen(ind_s) = gp_fsmpri_sgen(ind_s + 1)
+                End If
+                If gp_spence AndAlso gp_spence_on Then
+                    gp_fsspen_sgen(ind_s) = gp_fsspen_sgen(ind_s + 1)
+                End If
             Next
+            ' The Bishop, Morgenstern-Price and Spencer extremes are found again in the shifted tables.
+            If gp_bishop AndAlso gp_bishop_on Then
+                BishopMinimo()
+                BishopMassimo()
+            End If
+            If gp_morpri AndAlso gp_morpri_on Then
+                MorPriceMinimo()
+                MorPriceMassimo()
+            End If
+            If gp_spence AndAlso gp_spence_on Then
+                SpencerMinimo()
+                SpencerMassimo()
+            End If
             If Eps1 = 1 Then
                 FelleniusMinimo()
             End If

@@ -448,16 +448,16 @@ Public Class VisualizzaStrisce
 
             EliminaSuperficieGenerica(gp_supgen_sel, gp_metodo)
 
-            ' nuova selezione
+            ' nuova selezione: the next surface has moved into the deleted one's index; after the
+            ' last one, the new last is selected
             gp_supgen_sel = Convert.ToInt32(ud_superfici.Value) - 1
 
-            'GENERATA 0 SUPERFICI DI ROTTURA. Bug 16428
-            If gp_supgen_sel = 0 Then gp_supgen_sel = 1 'evita bug  
+            If gp_supgen_sel > gp_nsuper - 1 And gp_nsuper > 0 Then gp_supgen_sel = gp_nsuper - 1
 
             If gp_nsuper > 0 Then
                 ud_superfici.Minimum = 1
                 ud_superfici.Maximum = gp_nsuper
-                ud_superfici.Value = gp_supgen_sel
+                ud_superfici.Value = gp_supgen_sel + 1
                 ud_superfici.Enabled = True
             Else
                 ud_superfici.Minimum = 0

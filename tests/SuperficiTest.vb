@@ -342,6 +342,28 @@ Public Class SuperficiTest
             If k > 0 Then Assert.True(gp_fsfell_sgen(k) > gp_fsfell_sgen(k - 1))
         Next
         Assert.Equal(gp_fsfell_sgen(0), gp_fsfell_min)
+
+        ' Morgenstern-Price too (behind the demo check); Visualizza strisce deletes surface 1: the
+        ' next one takes its place and its number, with its factors.
+        gp_morpri = True
+        Elabora(fm)
+        Dim fsf As Double = gp_fsfell_sgen(1), fsm As Double = gp_fsmpri_sgen(1)
+        Assert.True(fsm > gp_fsmpri_sgen(0) AndAlso gp_fsmpri_sgen(0) > 0)
+        Dim visto As Decimal = 0
+        RisultatiTest.Azioni.Clear()
+        RisultatiTest.Azioni("VisualizzaStrisce") = Sub(f)
+                                                        Dim vs As VisualizzaStrisce = CType(f, VisualizzaStrisce)
+                                                        vs.ud_superfici.Value = 1
+                                                        Programma.Clic(vs, "EliminaSuperificie_Click")
+                                                        visto = vs.ud_superfici.Value
+                                                    End Sub
+        RisultatiTest.Esegui(fm, "VisualizzaToolStripMenuItem_Click")
+        Assert.Equal(3, gp_nsuper)
+        Assert.Equal(0, gp_supgen_sel)
+        Assert.Equal(1D, visto)
+        Assert.Equal(fsf, gp_fsfell_sgen(0))
+        Assert.Equal(fsm, gp_fsmpri_sgen(0))
+        Assert.Equal(Enumerable.Range(0, 3).Min(Function(k) gp_fsmpri_sgen(k)), gp_fsmopr_min)
     End Sub
 
     ''' <summary>Calcolo > Elabora, confirmed when the run ends; returns the log of the run.</summary>
