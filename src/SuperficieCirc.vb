@@ -281,11 +281,11 @@ Public Class SuperficieCirc
 
     '''<summary>Gestice i limiti inseriti per l'ordinata di origine</summary>
     Private Sub num_yorigine_ISNumTextChanging(ByVal sender As Object, ByVal e As OmniaIS.CtrNumero.ISNumTextChangingEventArgs) Handles num_yorigine.ISNumTextChanging
-        Dim MaxX As Double
+        Dim MinY As Double
 
         '****agisce in maniera differente a seconda del tipo di dato inserito
-        MaxX = ModuleStrati.CalcolaMaxX()
-        If e.ValoreNuovo >= MaxX * 100 Then
+        MinY = ModuleStrati.CalcolaMinY()
+        If e.ValoreNuovo >= MinY * 100 Then
             'valore nei limiti
             e.ConsentiModifica = True
             gp_yorigi = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.cm, UMis.UnitaLunghezza.metro)

@@ -452,7 +452,7 @@ Public Class SuperficieCircNuova
         Dim d_xmin, d_xmax, d_ymin, d_ymax As Double
         ModuleStrati.CalcolaLimiti(d_xmin, d_ymin, d_xmax, d_ymax)
         ' P2 must also lie strictly to the right of x1, in addition to the drawing limits.
-        If e.ValoreNuovo >= d_xmin * 100 And e.ValoreNuovo <= d_xmax * 100 And e.ValoreNuovo > Module1.gp_x1punt Then
+        If e.ValoreNuovo >= d_xmin * 100 And e.ValoreNuovo <= d_xmax * 100 And e.ValoreNuovo > Module1.gp_x1punt * 100 Then
             e.ConsentiModifica = True
             Err.SetError(num_xp2, "")
             Module1.gp_x2punt = OmniaIS.UMis.ConvertiLunghezza(e.ValoreNuovo, OmniaIS.UMis.UnitaLunghezza.cm, OmniaIS.UMis.UnitaLunghezza.metro)

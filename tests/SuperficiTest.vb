@@ -220,6 +220,8 @@ Public Class SuperficiTest
                                                                Scrivi(s.num_xp1, "1000")
                                                                Scrivi(s.num_yp1, "1500")
                                                                Scrivi(s.num_xp2, "4000")
+                                                               ' left of P1 (1000 cm): refused
+                                                               Scrivi(s.num_xp2, "500")
                                                                Scrivi(s.num_yp2, "300")
                                                            End Sub)
         Assert.Equal(4, gp_ncentri)
