@@ -750,8 +750,8 @@ Public Class SuperficieCirc
         '****....se la riga sia evidenziata o meno...
         Dim rigaI, rigaF As Integer
         If gri_segmento.GriSelRighe(rigaI, rigaF) > 0 Then
-            For i As Integer = rigaI To rigaF
-                '.....toglie il punto evidenziato......
+            For i As Integer = rigaI To Math.Min(rigaF, rigaI + gp_segnum - 3)
+                '.....toglie il punto evidenziato (il segmento tiene almeno due punti)......
                 ModuleStrati.EliminaPuntoSegmento(rigaI)
             Next i
         Else

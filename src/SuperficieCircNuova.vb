@@ -660,9 +660,9 @@ Public Class SuperficieCircNuova
         Dim prig2 As Integer
         If gri_segmento.GriSelRighe(prig1, prig2) > 0 Then
             Dim i As Integer
-            For i = prig1 To prig2
+            For i = prig1 To Math.Min(prig2, prig1 + Module1.gp_segnum - 3)
                 ' The index stays at prig1 on every pass. The loop count, not the index, covers
-                ' the selected rows.
+                ' the selected rows, as many as leave the segment its two points.
                 ModuleStrati.EliminaPuntoSegmento(prig1)
             Next i
         Else    'Elimina l'ultimo punto

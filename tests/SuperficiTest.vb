@@ -236,6 +236,13 @@ Public Class SuperficiTest
 
     ''' <summary>Segment of two points (cm) in the grid of Imposta superficie.</summary>
     Private Shared Sub Segmento(ByVal s As SuperficieCircNuova, ByVal x1 As String, ByVal y1 As String, ByVal x2 As String, ByVal y2 As String)
+        ' every row selected: Cancella deletes as many as leave the segment two points
+        If gp_segnum > 2 Then
+            For Each r As DataGridViewRow In s.gri_segmento.Controls.OfType(Of DataGridView)().First().Rows
+                r.Selected = True
+            Next
+            Programma.Clic(s, "Cancella_Click")
+        End If
         While gp_segnum > 2
             Programma.Clic(s, "Cancella_Click")
         End While
