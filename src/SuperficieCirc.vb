@@ -798,4 +798,9 @@ Public Class SuperficieCirc
         Me.Close()
     End Sub
 
+    Private Sub SuperficieCirc_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        '****chiusura dalla finestra: come annulla
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK And Me.DialogResult <> Windows.Forms.DialogResult.Yes Then backup_ripristina()
+    End Sub
+
 End Class

@@ -710,5 +710,9 @@ Public Class SuperficieCircNuova
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
+    Private Sub SuperficieCircNuova_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' The close box cancels as Annulla does; Conferma (OK) and DisegnaPunti (Yes) keep the edits.
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK And Me.DialogResult <> Windows.Forms.DialogResult.Yes Then backup_ripristina()
+    End Sub
 
 End Class

@@ -134,6 +134,23 @@ Public Class SuperficiTest
         Assert.Equal(Somma(), gp_nsuptot)
         Assert.Single(Programma.Messaggi)
         Assert.StartsWith("Sono state generate " & gp_nsuptot & " superfici di scivolamento." & vbCrLf & "Il numero di centri è pari a 12.", Programma.Messaggi(0))
+
+        ' Imposta superficie closed by its close box after a new origin: the grid stays as it was.
+        Programma.Esegui(Sub() Programma.Clic(fm, "GeneraliCalcoloToolStripMenuItem_Click"),
+            Function(f, testo)
+                If testo IsNot Nothing Then Return DialogResult.OK
+                If TypeOf f Is AnalisiGenerali Then
+                    f.BeginInvoke(New Action(Sub()
+                                                 Programma.Clic(f, "ImpSuperficie_Click")
+                                                 Programma.Clic(f, "Conferma_Click")
+                                             End Sub))
+                    Return DialogResult.None
+                End If
+                Scrivi(CType(f, SuperficieCircNuova).num_xorigine, "1000")
+                Return DialogResult.Cancel
+            End Function)
+        Assert.Equal(12, gp_ncentri)
+        Assert.Equal(31.0, gp_xcentro(6), 6)
     End Sub
 
     ''' <summary>Largest vertical distance between the arc of surface isup of centre ic and the ground above it, sampled.</summary>
