@@ -26,7 +26,8 @@ Partial Public Module ModuloDisegni
         puntd0 = New G2dPunto
         puntsx = New G2dPunto
         puntp = New G2dPunto
-        Dim distp As Double
+        ' Heights and abscissae closer than distp count as equal, as in DisegnaTipoStriscia.
+        Dim distp As Double = 0.001
         Dim punts, puntw1, puntw2 As G2dPunto
         Dim poli As G2dPoligono
         Dim puntds As New G2dPunto
