@@ -260,9 +260,6 @@ Public Class SuperficiTest
             Next
             Programma.Clic(s, "Cancella_Click")
         End If
-        While gp_segnum > 2
-            Programma.Clic(s, "Cancella_Click")
-        End While
         Cella(s.gri_segmento, 0, 0, x1)
         Cella(s.gri_segmento, 0, 1, y1)
         Cella(s.gri_segmento, 1, 0, x2)
